@@ -1,0 +1,53 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnALSO_ALRemove As System.Windows.Forms.Button
+    Friend WithEvents btnALSO_ALAmend As System.Windows.Forms.Button
+    Friend WithEvents btnALSO_SORemove As System.Windows.Forms.Button
+    Friend WithEvents btnALSO_SOAmend As System.Windows.Forms.Button
+    Friend WithEvents fgALSO_AL As AxVSFlex7N.AxVSFlexGrid
+    Friend WithEvents lblALSO_ALCondition As System.Windows.Forms.Label
+    Friend WithEvents lblALSO_ALAC As System.Windows.Forms.Label
+    Friend WithEvents lblALSO_SOPrice As System.Windows.Forms.Label
+    Friend WithEvents lblALSO_SOQuantity As System.Windows.Forms.Label
+    Friend WithEvents lblALSO_SOBuySell As System.Windows.Forms.Label
+    Friend WithEvents lblALSO_SOContract As System.Windows.Forms.Label
+    Friend WithEvents lblALSO_SOAC As System.Windows.Forms.Label
+    Friend WithEvents lblALSO_ALCompare As System.Windows.Forms.Label
+    Friend WithEvents lblALSO_ALPrice As System.Windows.Forms.Label
+    Friend WithEvents lblALSO_ALPriceType As System.Windows.Forms.Label
+    Friend WithEvents lblALSO_ALContract As System.Windows.Forms.Label
+    Friend WithEvents btnALSO_ALSearchContract As System.Windows.Forms.Button
+    Friend WithEvents btnALSO_ALSearchAC As System.Windows.Forms.Button
+    Friend WithEvents btnALSO_SOSearchAC As System.Windows.Forms.Button
+    Friend WithEvents btnALSO_SOSearchContract As System.Windows.Forms.Button
+    Friend WithEvents VScrollBarALSO_SOQuantity As System.Windows.Forms.VScrollBar
+    Friend WithEvents VScrollBarALSO_ALPrice As System.Windows.Forms.VScrollBar
+    Friend WithEvents VScrollBarALSO_SOPrice As System.Windows.Forms.VScrollBar
+    Friend WithEvents tabChart As System.Windows.Forms.TabPage
+    Friend WithEvents AxTChart As AxTeeChart.AxTChart
+    Friend WithEvents cboChart_Contract As System.Windows.Forms.ComboBox
+    Friend WithEvents lstChart_Choice As System.Windows.Forms.ListBox
+    Friend WithEvents gpBoxChart_Type As System.Windows.Forms.GroupBox
+    Friend WithEvents gpBoxChart_MA As System.Windows.Forms.GroupBox
+    Friend WithEvents gpBoxChart_Indicator As System.Windows.Forms.GroupBox
+    Friend WithEvents gpBoxChart_Buttons As System.Windows.Forms.GroupBox
+    Friend WithEvents radioChart_RSI As System.Windows.Forms.RadioButton
+    Friend WithEvents radioChart_MACD As System.Windows.Forms.RadioButton
+    Friend WithEvents lblChart_RSIPeriod As System.Windows.Forms.Label
+    Friend WithEvents txtChart_Period As System.Windows.Forms.TextBox
+    Friend WithEvents VScrollBarChart_Period As System.Windows.Forms.VScrollBar
+    Friend WithEvents btnChart_RSISet As System.Windows.Forms.Button
+    Friend WithEvents chkChart_MA As System.Windows.Forms.CheckBox
+    Friend WithEvents lblChart_MAPeriod As System.Windows.Forms.Label
+    Friend WithEvents lbl_ChartMALine1 As System.Windows.Forms.Label
+    Friend WithEvents VScrollBarChart_MA1 As System.Windows.Forms.VScrollBar
+    Friend WithEvents txtChart_MA1 As System.Windows.Forms.TextBox
+    Friend WithEvents VScrollBarChart_MA2 As System.Windows.Forms.VScrollBar
+    Friend WithEvents txtChart_MA2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents VScrollBarChart_MA3 As System.Windows.Forms.VScrollBar
+    Friend WithEvents txtChart_MA3 As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents btnChart_MASet As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,514 @@
+Partial Public Class frmMain
+	Inherits System.Windows.Forms.Form
+#Region " Windows Form Designer generated code "
+
+	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponentPart6()
+        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmMain))
+        Me.ButBasFutChart.Location = New System.Drawing.Point(160, 48)
+        Me.ButBasFutChart.Name = "ButBasFutChart"
+        Me.ButBasFutChart.Size = New System.Drawing.Size(156, 32)
+        Me.ButBasFutChart.TabIndex = 9
+        Me.ButBasFutChart.Text = "Basic Chart"
+        Me.gpBoxChart_Buttons.Controls.Add(Me.chkChart_Line)
+        Me.gpBoxChart_Buttons.Controls.Add(Me.btnChart_NormalView)
+        Me.gpBoxChart_Buttons.Controls.Add(Me.btnChart_ZoomIn)
+        Me.gpBoxChart_Buttons.Controls.Add(Me.btnChart_ZoomOut)
+        Me.gpBoxChart_Buttons.Controls.Add(Me.btnChart_Clear)
+        Me.gpBoxChart_Buttons.Location = New System.Drawing.Point(556, -4)
+        Me.gpBoxChart_Buttons.Name = "gpBoxChart_Buttons"
+        Me.gpBoxChart_Buttons.Size = New System.Drawing.Size(96, 68)
+        Me.gpBoxChart_Buttons.TabIndex = 6
+        Me.gpBoxChart_Buttons.TabStop = False
+        Me.chkChart_Line.Appearance = System.Windows.Forms.Appearance.Button
+        Me.chkChart_Line.Image = CType(resources.GetObject("chkChart_Line.Image"), System.Drawing.Image)
+        Me.chkChart_Line.ImageAlign = System.Drawing.ContentAlignment.BottomRight
+        Me.chkChart_Line.Location = New System.Drawing.Point(8, 12)
+        Me.chkChart_Line.Name = "chkChart_Line"
+        Me.chkChart_Line.Size = New System.Drawing.Size(24, 24)
+        Me.chkChart_Line.TabIndex = 5
+        Me.btnChart_NormalView.Image = CType(resources.GetObject("btnChart_NormalView.Image"), System.Drawing.Image)
+        Me.btnChart_NormalView.ImageAlign = System.Drawing.ContentAlignment.BottomRight
+        Me.btnChart_NormalView.Location = New System.Drawing.Point(8, 40)
+        Me.btnChart_NormalView.Name = "btnChart_NormalView"
+        Me.btnChart_NormalView.Size = New System.Drawing.Size(24, 24)
+        Me.btnChart_NormalView.TabIndex = 4
+        Me.btnChart_ZoomIn.Image = CType(resources.GetObject("btnChart_ZoomIn.Image"), System.Drawing.Image)
+        Me.btnChart_ZoomIn.ImageAlign = System.Drawing.ContentAlignment.BottomRight
+        Me.btnChart_ZoomIn.Location = New System.Drawing.Point(64, 40)
+        Me.btnChart_ZoomIn.Name = "btnChart_ZoomIn"
+        Me.btnChart_ZoomIn.Size = New System.Drawing.Size(24, 24)
+        Me.btnChart_ZoomIn.TabIndex = 3
+        Me.btnChart_ZoomOut.Image = CType(resources.GetObject("btnChart_ZoomOut.Image"), System.Drawing.Image)
+        Me.btnChart_ZoomOut.ImageAlign = System.Drawing.ContentAlignment.BottomRight
+        Me.btnChart_ZoomOut.Location = New System.Drawing.Point(36, 40)
+        Me.btnChart_ZoomOut.Name = "btnChart_ZoomOut"
+        Me.btnChart_ZoomOut.Size = New System.Drawing.Size(24, 24)
+        Me.btnChart_ZoomOut.TabIndex = 2
+        Me.btnChart_Clear.Image = CType(resources.GetObject("btnChart_Clear.Image"), System.Drawing.Image)
+        Me.btnChart_Clear.ImageAlign = System.Drawing.ContentAlignment.BottomRight
+        Me.btnChart_Clear.Location = New System.Drawing.Point(36, 12)
+        Me.btnChart_Clear.Name = "btnChart_Clear"
+        Me.btnChart_Clear.Size = New System.Drawing.Size(24, 24)
+        Me.btnChart_Clear.TabIndex = 0
+        Me.gpBoxChart_Indicator.Controls.Add(Me.btnChart_RSISet)
+        Me.gpBoxChart_Indicator.Controls.Add(Me.VScrollBarChart_Period)
+        Me.gpBoxChart_Indicator.Controls.Add(Me.txtChart_Period)
+        Me.gpBoxChart_Indicator.Controls.Add(Me.lblChart_RSIPeriod)
+        Me.gpBoxChart_Indicator.Controls.Add(Me.radioChart_MACD)
+        Me.gpBoxChart_Indicator.Controls.Add(Me.radioChart_RSI)
+        Me.gpBoxChart_Indicator.Location = New System.Drawing.Point(248, 12)
+        Me.gpBoxChart_Indicator.Name = "gpBoxChart_Indicator"
+        Me.gpBoxChart_Indicator.Size = New System.Drawing.Size(364, 68)
+        Me.gpBoxChart_Indicator.TabIndex = 5
+        Me.gpBoxChart_Indicator.TabStop = False
+        Me.btnChart_RSISet.Location = New System.Drawing.Point(244, 16)
+        Me.btnChart_RSISet.Name = "btnChart_RSISet"
+        Me.btnChart_RSISet.Size = New System.Drawing.Size(56, 23)
+        Me.btnChart_RSISet.TabIndex = 5
+        Me.btnChart_RSISet.Text = "Set"
+        Me.VScrollBarChart_Period.Location = New System.Drawing.Point(220, 15)
+        Me.VScrollBarChart_Period.Name = "VScrollBarChart_Period"
+        Me.VScrollBarChart_Period.Size = New System.Drawing.Size(14, 22)
+        Me.VScrollBarChart_Period.TabIndex = 4
+        Me.txtChart_Period.Location = New System.Drawing.Point(180, 16)
+        Me.txtChart_Period.Name = "txtChart_Period"
+        Me.txtChart_Period.Size = New System.Drawing.Size(40, 21)
+        Me.txtChart_Period.TabIndex = 3
+        Me.txtChart_Period.Text = ""
+        Me.lblChart_RSIPeriod.Location = New System.Drawing.Point(136, 16)
+        Me.lblChart_RSIPeriod.Name = "lblChart_RSIPeriod"
+        Me.lblChart_RSIPeriod.Size = New System.Drawing.Size(44, 23)
+        Me.lblChart_RSIPeriod.TabIndex = 2
+        Me.lblChart_RSIPeriod.Text = "Period"
+        Me.radioChart_MACD.Location = New System.Drawing.Point(12, 40)
+        Me.radioChart_MACD.Name = "radioChart_MACD"
+        Me.radioChart_MACD.TabIndex = 1
+        Me.radioChart_MACD.Text = "MACD"
+        Me.radioChart_RSI.Checked = True
+        Me.radioChart_RSI.Location = New System.Drawing.Point(12, 12)
+        Me.radioChart_RSI.Name = "radioChart_RSI"
+        Me.radioChart_RSI.TabIndex = 0
+        Me.radioChart_RSI.TabStop = True
+        Me.radioChart_RSI.Text = "RSI"
+        Me.gpBoxChart_MA.Controls.Add(Me.chkChart_MA)
+        Me.gpBoxChart_MA.Controls.Add(Me.btnChart_MASet)
+        Me.gpBoxChart_MA.Controls.Add(Me.VScrollBarChart_MA3)
+        Me.gpBoxChart_MA.Controls.Add(Me.txtChart_MA3)
+        Me.gpBoxChart_MA.Controls.Add(Me.Label2)
+        Me.gpBoxChart_MA.Controls.Add(Me.VScrollBarChart_MA2)
+        Me.gpBoxChart_MA.Controls.Add(Me.txtChart_MA2)
+        Me.gpBoxChart_MA.Controls.Add(Me.Label1)
+        Me.gpBoxChart_MA.Controls.Add(Me.VScrollBarChart_MA1)
+        Me.gpBoxChart_MA.Controls.Add(Me.txtChart_MA1)
+        Me.gpBoxChart_MA.Controls.Add(Me.lbl_ChartMALine1)
+        Me.gpBoxChart_MA.Controls.Add(Me.lblChart_MAPeriod)
+        Me.gpBoxChart_MA.Location = New System.Drawing.Point(220, 4)
+        Me.gpBoxChart_MA.Name = "gpBoxChart_MA"
+        Me.gpBoxChart_MA.Size = New System.Drawing.Size(344, 68)
+        Me.gpBoxChart_MA.TabIndex = 4
+        Me.gpBoxChart_MA.TabStop = False
+        Me.chkChart_MA.Location = New System.Drawing.Point(8, 16)
+        Me.chkChart_MA.Name = "chkChart_MA"
+        Me.chkChart_MA.Size = New System.Drawing.Size(132, 20)
+        Me.chkChart_MA.TabIndex = 0
+        Me.chkChart_MA.Text = "Moving Average"
+        Me.btnChart_MASet.Location = New System.Drawing.Point(276, 12)
+        Me.btnChart_MASet.Name = "btnChart_MASet"
+        Me.btnChart_MASet.Size = New System.Drawing.Size(60, 22)
+        Me.btnChart_MASet.TabIndex = 13
+        Me.btnChart_MASet.Text = "Set"
+        Me.VScrollBarChart_MA3.Location = New System.Drawing.Point(320, 40)
+        Me.VScrollBarChart_MA3.Name = "VScrollBarChart_MA3"
+        Me.VScrollBarChart_MA3.Size = New System.Drawing.Size(14, 22)
+        Me.VScrollBarChart_MA3.TabIndex = 12
+        Me.txtChart_MA3.Location = New System.Drawing.Point(288, 40)
+        Me.txtChart_MA3.Name = "txtChart_MA3"
+        Me.txtChart_MA3.Size = New System.Drawing.Size(32, 21)
+        Me.txtChart_MA3.TabIndex = 11
+        Me.txtChart_MA3.Text = "50"
+        Me.Label2.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.Label2.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.ForeColor = System.Drawing.Color.White
+        Me.Label2.Location = New System.Drawing.Point(268, 40)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(18, 18)
+        Me.Label2.TabIndex = 10
+        Me.Label2.Text = "3"
+        Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.VScrollBarChart_MA2.Location = New System.Drawing.Point(240, 40)
+        Me.VScrollBarChart_MA2.Name = "VScrollBarChart_MA2"
+        Me.VScrollBarChart_MA2.Size = New System.Drawing.Size(14, 22)
+        Me.VScrollBarChart_MA2.TabIndex = 9
+        Me.txtChart_MA2.Location = New System.Drawing.Point(208, 40)
+        Me.txtChart_MA2.Name = "txtChart_MA2"
+        Me.txtChart_MA2.Size = New System.Drawing.Size(32, 21)
+        Me.txtChart_MA2.TabIndex = 8
+        Me.txtChart_MA2.Text = "20"
+        Me.Label1.BackColor = System.Drawing.Color.Green
+        Me.Label1.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.ForeColor = System.Drawing.Color.White
+        Me.Label1.Location = New System.Drawing.Point(188, 40)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(18, 18)
+        Me.Label1.TabIndex = 7
+        Me.Label1.Text = "2"
+        Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.VScrollBarChart_MA1.Location = New System.Drawing.Point(160, 40)
+        Me.VScrollBarChart_MA1.Name = "VScrollBarChart_MA1"
+        Me.VScrollBarChart_MA1.Size = New System.Drawing.Size(14, 22)
+        Me.VScrollBarChart_MA1.TabIndex = 6
+        Me.txtChart_MA1.Location = New System.Drawing.Point(128, 40)
+        Me.txtChart_MA1.Name = "txtChart_MA1"
+        Me.txtChart_MA1.Size = New System.Drawing.Size(32, 21)
+        Me.txtChart_MA1.TabIndex = 5
+        Me.txtChart_MA1.Text = "10"
+        Me.lbl_ChartMALine1.BackColor = System.Drawing.Color.Blue
+        Me.lbl_ChartMALine1.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_ChartMALine1.ForeColor = System.Drawing.Color.White
+        Me.lbl_ChartMALine1.Location = New System.Drawing.Point(108, 40)
+        Me.lbl_ChartMALine1.Name = "lbl_ChartMALine1"
+        Me.lbl_ChartMALine1.Size = New System.Drawing.Size(18, 18)
+        Me.lbl_ChartMALine1.TabIndex = 2
+        Me.lbl_ChartMALine1.Text = "1"
+        Me.lbl_ChartMALine1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblChart_MAPeriod.Location = New System.Drawing.Point(8, 44)
+        Me.lblChart_MAPeriod.Name = "lblChart_MAPeriod"
+        Me.lblChart_MAPeriod.Size = New System.Drawing.Size(76, 16)
+        Me.lblChart_MAPeriod.TabIndex = 1
+        Me.lblChart_MAPeriod.Text = "Period"
+        Me.lstChart_Choice.ItemHeight = 15
+        Me.lstChart_Choice.Location = New System.Drawing.Point(96, 4)
+        Me.lstChart_Choice.Name = "lstChart_Choice"
+        Me.lstChart_Choice.Size = New System.Drawing.Size(92, 49)
+        Me.lstChart_Choice.TabIndex = 2
+        Me.cboChart_Contract.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboChart_Contract.Location = New System.Drawing.Point(4, 4)
+        Me.cboChart_Contract.Name = "cboChart_Contract"
+        Me.cboChart_Contract.Size = New System.Drawing.Size(84, 23)
+        Me.cboChart_Contract.TabIndex = 1
+        Me.AxTChart.ContainingControl = Me
+        Me.AxTChart.Enabled = True
+        Me.AxTChart.Location = New System.Drawing.Point(0, 68)
+        Me.AxTChart.Name = "AxTChart"
+        Me.AxTChart.OcxState = CType(resources.GetObject("AxTChart.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.AxTChart.Size = New System.Drawing.Size(652, 408)
+        Me.AxTChart.TabIndex = 0
+        Me.tabMsg.Controls.Add(Me.txtMessage_Agreement)
+        Me.tabMsg.Controls.Add(Me.txtMessage_ServiceProvider)
+        Me.tabMsg.Controls.Add(Me.lblMessage_Agreement)
+        Me.tabMsg.Controls.Add(Me.lblMessage_ServiceProvider)
+        Me.tabMsg.Location = New System.Drawing.Point(4, 44)
+        Me.tabMsg.Name = "tabMsg"
+        Me.tabMsg.Size = New System.Drawing.Size(656, 496)
+        Me.tabMsg.TabIndex = 10
+        Me.tabMsg.Text = "Message"
+        Me.txtMessage_Agreement.BackColor = System.Drawing.Color.White
+        Me.txtMessage_Agreement.Location = New System.Drawing.Point(0, 264)
+        Me.txtMessage_Agreement.Multiline = True
+        Me.txtMessage_Agreement.Name = "txtMessage_Agreement"
+        Me.txtMessage_Agreement.ReadOnly = True
+        Me.txtMessage_Agreement.ScrollBars = System.Windows.Forms.ScrollBars.Both
+        Me.txtMessage_Agreement.Size = New System.Drawing.Size(656, 216)
+        Me.txtMessage_Agreement.TabIndex = 59
+        Me.txtMessage_Agreement.Text = ""
+        Me.txtMessage_ServiceProvider.BackColor = System.Drawing.Color.White
+        Me.txtMessage_ServiceProvider.Location = New System.Drawing.Point(0, 24)
+        Me.txtMessage_ServiceProvider.Multiline = True
+        Me.txtMessage_ServiceProvider.Name = "txtMessage_ServiceProvider"
+        Me.txtMessage_ServiceProvider.ReadOnly = True
+        Me.txtMessage_ServiceProvider.ScrollBars = System.Windows.Forms.ScrollBars.Both
+        Me.txtMessage_ServiceProvider.Size = New System.Drawing.Size(656, 216)
+        Me.txtMessage_ServiceProvider.TabIndex = 58
+        Me.txtMessage_ServiceProvider.Text = ""
+        Me.lblMessage_Agreement.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblMessage_Agreement.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.lblMessage_Agreement.Location = New System.Drawing.Point(8, 248)
+        Me.lblMessage_Agreement.Name = "lblMessage_Agreement"
+        Me.lblMessage_Agreement.Size = New System.Drawing.Size(472, 16)
+        Me.lblMessage_Agreement.TabIndex = 57
+        Me.lblMessage_Agreement.Text = "Agreement"
+        Me.lblMessage_ServiceProvider.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblMessage_ServiceProvider.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.lblMessage_ServiceProvider.Location = New System.Drawing.Point(8, 8)
+        Me.lblMessage_ServiceProvider.Name = "lblMessage_ServiceProvider"
+        Me.lblMessage_ServiceProvider.Size = New System.Drawing.Size(472, 16)
+        Me.lblMessage_ServiceProvider.TabIndex = 56
+        Me.lblMessage_ServiceProvider.Text = "Message from Service Provider"
+        Me.tabNews.Controls.Add(Me.lblNews)
+        Me.tabNews.Controls.Add(Me.AxWebBrowser)
+        Me.tabNews.Location = New System.Drawing.Point(4, 44)
+        Me.tabNews.Name = "tabNews"
+        Me.tabNews.Size = New System.Drawing.Size(656, 496)
+        Me.tabNews.TabIndex = 12
+        Me.tabNews.Text = "News"
+        Me.lblNews.Font = New System.Drawing.Font("Arial", 18.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblNews.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.lblNews.Location = New System.Drawing.Point(8, 8)
+        Me.lblNews.Name = "lblNews"
+        Me.lblNews.Size = New System.Drawing.Size(296, 40)
+        Me.lblNews.TabIndex = 42
+        Me.lblNews.Text = "News"
+        Me.AxWebBrowser.ContainingControl = Me
+        Me.AxWebBrowser.Enabled = True
+        Me.AxWebBrowser.Location = New System.Drawing.Point(4, 48)
+        Me.AxWebBrowser.OcxState = CType(resources.GetObject("AxWebBrowser.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.AxWebBrowser.Size = New System.Drawing.Size(648, 432)
+        Me.AxWebBrowser.TabIndex = 0
+        Me.tab20Depth.Controls.Add(Me.BtnEject)
+        Me.tab20Depth.Controls.Add(Me.btn20PriceDepth_Connect)
+        Me.tab20Depth.Controls.Add(Me.btn20PriceDepth_Remove)
+        Me.tab20Depth.Controls.Add(Me.lbl20PriceDepth_PowerBars)
+        Me.tab20Depth.Controls.Add(Me.panel20PriceDepth_PowerBarContainer)
+        Me.tab20Depth.Controls.Add(Me.lbl20PriceDepth_Contract)
+        Me.tab20Depth.Controls.Add(Me.gpBox20PriceDepth_Contract)
+        Me.tab20Depth.Controls.Add(Me.fg20PriceDepth)
+        Me.tab20Depth.Controls.Add(Me.lbl20PriceDepth)
+        Me.tab20Depth.Location = New System.Drawing.Point(4, 44)
+        Me.tab20Depth.Name = "tab20Depth"
+        Me.tab20Depth.Size = New System.Drawing.Size(656, 496)
+        Me.tab20Depth.TabIndex = 13
+        Me.tab20Depth.Text = "20 Price Depth"
+        Me.BtnEject.Location = New System.Drawing.Point(16, 112)
+        Me.BtnEject.Name = "BtnEject"
+        Me.BtnEject.Size = New System.Drawing.Size(136, 24)
+        Me.BtnEject.TabIndex = 69
+        Me.BtnEject.Text = "New Window Display"
+        Me.btn20PriceDepth_Connect.Location = New System.Drawing.Point(8, 112)
+        Me.btn20PriceDepth_Connect.Name = "btn20PriceDepth_Connect"
+        Me.btn20PriceDepth_Connect.Size = New System.Drawing.Size(72, 23)
+        Me.btn20PriceDepth_Connect.TabIndex = 67
+        Me.btn20PriceDepth_Connect.Text = "Show"
+        Me.btn20PriceDepth_Connect.Visible = False
+        Me.btn20PriceDepth_Remove.Location = New System.Drawing.Point(88, 112)
+        Me.btn20PriceDepth_Remove.Name = "btn20PriceDepth_Remove"
+        Me.btn20PriceDepth_Remove.Size = New System.Drawing.Size(72, 23)
+        Me.btn20PriceDepth_Remove.TabIndex = 66
+        Me.btn20PriceDepth_Remove.Text = "Clear"
+        Me.btn20PriceDepth_Remove.Visible = False
+        Me.lbl20PriceDepth_PowerBars.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lbl20PriceDepth_PowerBars.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl20PriceDepth_PowerBars.Location = New System.Drawing.Point(169, 432)
+        Me.lbl20PriceDepth_PowerBars.Name = "lbl20PriceDepth_PowerBars"
+        Me.lbl20PriceDepth_PowerBars.Size = New System.Drawing.Size(416, 24)
+        Me.lbl20PriceDepth_PowerBars.TabIndex = 65
+        Me.lbl20PriceDepth_PowerBars.Text = "Contract quantities of first 20-level price depth"
+        Me.lbl20PriceDepth_PowerBars.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.panel20PriceDepth_PowerBarContainer.BackColor = System.Drawing.SystemColors.Control
+        Me.panel20PriceDepth_PowerBarContainer.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.panel20PriceDepth_PowerBarContainer.Controls.Add(Me.lbl20PriceDepth_PowerBarBid)
+        Me.panel20PriceDepth_PowerBarContainer.Controls.Add(Me.lbl20PriceDepth_PowerBarAsk)
+        Me.panel20PriceDepth_PowerBarContainer.Location = New System.Drawing.Point(169, 456)
+        Me.panel20PriceDepth_PowerBarContainer.Name = "panel20PriceDepth_PowerBarContainer"
+        Me.panel20PriceDepth_PowerBarContainer.Size = New System.Drawing.Size(416, 24)
+        Me.panel20PriceDepth_PowerBarContainer.TabIndex = 64
+        Me.lbl20PriceDepth_PowerBarBid.BackColor = System.Drawing.Color.Red
+        Me.lbl20PriceDepth_PowerBarBid.Font = New System.Drawing.Font("Arial", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl20PriceDepth_PowerBarBid.Location = New System.Drawing.Point(0, 0)
+        Me.lbl20PriceDepth_PowerBarBid.Name = "lbl20PriceDepth_PowerBarBid"
+        Me.lbl20PriceDepth_PowerBarBid.Size = New System.Drawing.Size(208, 24)
+        Me.lbl20PriceDepth_PowerBarBid.TabIndex = 1
+        Me.lbl20PriceDepth_PowerBarBid.Text = "0"
+        Me.lbl20PriceDepth_PowerBarBid.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lbl20PriceDepth_PowerBarAsk.BackColor = System.Drawing.Color.Blue
+        Me.lbl20PriceDepth_PowerBarAsk.Font = New System.Drawing.Font("Arial", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl20PriceDepth_PowerBarAsk.Location = New System.Drawing.Point(208, 0)
+        Me.lbl20PriceDepth_PowerBarAsk.Name = "lbl20PriceDepth_PowerBarAsk"
+        Me.lbl20PriceDepth_PowerBarAsk.Size = New System.Drawing.Size(208, 24)
+        Me.lbl20PriceDepth_PowerBarAsk.TabIndex = 0
+        Me.lbl20PriceDepth_PowerBarAsk.Text = "0"
+        Me.lbl20PriceDepth_PowerBarAsk.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lbl20PriceDepth_Contract.Font = New System.Drawing.Font("Arial", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl20PriceDepth_Contract.Location = New System.Drawing.Point(288, 16)
+        Me.lbl20PriceDepth_Contract.Name = "lbl20PriceDepth_Contract"
+        Me.lbl20PriceDepth_Contract.Size = New System.Drawing.Size(296, 24)
+        Me.lbl20PriceDepth_Contract.TabIndex = 45
+        Me.lbl20PriceDepth_Contract.Text = "..."
+        Me.lbl20PriceDepth_Contract.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.gpBox20PriceDepth_Contract.Controls.Add(Me.cbo20PriceDepth_Contract)
+        Me.gpBox20PriceDepth_Contract.Location = New System.Drawing.Point(4, 48)
+        Me.gpBox20PriceDepth_Contract.Name = "gpBox20PriceDepth_Contract"
+        Me.gpBox20PriceDepth_Contract.Size = New System.Drawing.Size(156, 56)
+        Me.gpBox20PriceDepth_Contract.TabIndex = 36
+        Me.gpBox20PriceDepth_Contract.TabStop = False
+        Me.gpBox20PriceDepth_Contract.Text = "Choose Contract"
+        Me.cbo20PriceDepth_Contract.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cbo20PriceDepth_Contract.Location = New System.Drawing.Point(6, 24)
+        Me.cbo20PriceDepth_Contract.Name = "cbo20PriceDepth_Contract"
+        Me.cbo20PriceDepth_Contract.Size = New System.Drawing.Size(144, 23)
+        Me.cbo20PriceDepth_Contract.TabIndex = 35
+        Me.fg20PriceDepth.ContainingControl = Me
+        Me.fg20PriceDepth.Location = New System.Drawing.Point(168, 48)
+        Me.fg20PriceDepth.Name = "fg20PriceDepth"
+        Me.fg20PriceDepth.OcxState = CType(resources.GetObject("fg20PriceDepth.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.fg20PriceDepth.Size = New System.Drawing.Size(419, 384)
+        Me.fg20PriceDepth.TabIndex = 34
+        Me.lbl20PriceDepth.Font = New System.Drawing.Font("Arial", 18.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl20PriceDepth.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.lbl20PriceDepth.Location = New System.Drawing.Point(8, 8)
+        Me.lbl20PriceDepth.Name = "lbl20PriceDepth"
+        Me.lbl20PriceDepth.Size = New System.Drawing.Size(280, 40)
+        Me.lbl20PriceDepth.TabIndex = 25
+        Me.lbl20PriceDepth.Text = "20 Price Depth"
+        Me.imageListTabMain.ImageSize = New System.Drawing.Size(14, 14)
+        Me.imageListTabMain.ImageStream = CType(resources.GetObject("imageListTabMain.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.imageListTabMain.TransparentColor = System.Drawing.Color.Transparent
+        Me.AxSSTabOrder_NotDone.ContainingControl = Me
+        Me.AxSSTabOrder_NotDone.Location = New System.Drawing.Point(2, 16)
+        Me.AxSSTabOrder_NotDone.Name = "AxSSTabOrder_NotDone"
+        Me.AxSSTabOrder_NotDone.OcxState = CType(resources.GetObject("AxSSTabOrder_NotDone.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.AxSSTabOrder_NotDone.Size = New System.Drawing.Size(342, 228)
+        Me.AxSSTabOrder_NotDone.TabIndex = 9
+        Me.btnOrder.Location = New System.Drawing.Point(280, 16)
+        Me.btnOrder.Name = "btnOrder"
+        Me.btnOrder.Size = New System.Drawing.Size(64, 20)
+        Me.btnOrder.TabIndex = 10
+        Me.btnOrder.Text = "Button1"
+        Me.fgOrder_NotDone.ContainingControl = Me
+        Me.fgOrder_NotDone.Location = New System.Drawing.Point(4, 40)
+        Me.fgOrder_NotDone.Name = "fgOrder_NotDone"
+        Me.fgOrder_NotDone.OcxState = CType(resources.GetObject("fgOrder_NotDone.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.fgOrder_NotDone.Size = New System.Drawing.Size(336, 200)
+        Me.fgOrder_NotDone.TabIndex = 11
+        Me.AxSSTabOrder_Done.ContainingControl = Me
+        Me.AxSSTabOrder_Done.Location = New System.Drawing.Point(2, 248)
+        Me.AxSSTabOrder_Done.Name = "AxSSTabOrder_Done"
+        Me.AxSSTabOrder_Done.OcxState = CType(resources.GetObject("AxSSTabOrder_Done.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.AxSSTabOrder_Done.Size = New System.Drawing.Size(342, 252)
+        Me.AxSSTabOrder_Done.TabIndex = 12
+        Me.txtOrder_AC.Location = New System.Drawing.Point(48, 248)
+        Me.txtOrder_AC.Name = "txtOrder_AC"
+        Me.txtOrder_AC.Size = New System.Drawing.Size(56, 20)
+        Me.txtOrder_AC.TabIndex = 14
+        Me.txtOrder_AC.Text = ""
+        Me.chkOrder_AC.Location = New System.Drawing.Point(112, 248)
+        Me.chkOrder_AC.Name = "chkOrder_AC"
+        Me.chkOrder_AC.Size = New System.Drawing.Size(48, 16)
+        Me.chkOrder_AC.TabIndex = 15
+        Me.chkOrder_AC.Text = "A/C"
+        Me.chkOrder_MyOrderOnly.Location = New System.Drawing.Point(160, 248)
+        Me.chkOrder_MyOrderOnly.Name = "chkOrder_MyOrderOnly"
+        Me.chkOrder_MyOrderOnly.Size = New System.Drawing.Size(88, 16)
+        Me.chkOrder_MyOrderOnly.TabIndex = 16
+        Me.chkOrder_MyOrderOnly.Text = "My Orders"
+        Me.chkOrder_DoneOnly.Location = New System.Drawing.Point(232, 248)
+        Me.chkOrder_DoneOnly.Name = "chkOrder_DoneOnly"
+        Me.chkOrder_DoneOnly.Size = New System.Drawing.Size(80, 16)
+        Me.chkOrder_DoneOnly.TabIndex = 17
+        Me.chkOrder_DoneOnly.Text = "Done Only"
+        Me.btnOrder_Print.Location = New System.Drawing.Point(304, 248)
+        Me.btnOrder_Print.Name = "btnOrder_Print"
+        Me.btnOrder_Print.Size = New System.Drawing.Size(40, 20)
+        Me.btnOrder_Print.TabIndex = 18
+        Me.btnOrder_Print.Text = "Print"
+        Me.lblOrder_Count.Location = New System.Drawing.Point(48, 250)
+        Me.lblOrder_Count.Name = "lblOrder_Count"
+        Me.lblOrder_Count.Size = New System.Drawing.Size(84, 16)
+        Me.lblOrder_Count.TabIndex = 19
+        Me.lblOrder_Count.Text = "Count"
+        Me.panelOrder_NotifyOutstanding.BackColor = System.Drawing.Color.RoyalBlue
+        Me.panelOrder_NotifyOutstanding.Location = New System.Drawing.Point(8, 8)
+        Me.panelOrder_NotifyOutstanding.Name = "panelOrder_NotifyOutstanding"
+        Me.panelOrder_NotifyOutstanding.Size = New System.Drawing.Size(56, 8)
+        Me.panelOrder_NotifyOutstanding.TabIndex = 20
+        Me.panelOrder_NotifyPending.AccessibleRole = System.Windows.Forms.AccessibleRole.Link
+        Me.panelOrder_NotifyPending.BackColor = System.Drawing.Color.RoyalBlue
+        Me.panelOrder_NotifyPending.Location = New System.Drawing.Point(80, 8)
+        Me.panelOrder_NotifyPending.Name = "panelOrder_NotifyPending"
+        Me.panelOrder_NotifyPending.Size = New System.Drawing.Size(40, 8)
+        Me.panelOrder_NotifyPending.TabIndex = 21
+        Me.panelOrder_NotifyApproval.BackColor = System.Drawing.Color.RoyalBlue
+        Me.panelOrder_NotifyApproval.Location = New System.Drawing.Point(136, 8)
+        Me.panelOrder_NotifyApproval.Name = "panelOrder_NotifyApproval"
+        Me.panelOrder_NotifyApproval.Size = New System.Drawing.Size(80, 8)
+        Me.panelOrder_NotifyApproval.TabIndex = 22
+        Me.AxSSTabEnterOrder.Location = New System.Drawing.Point(664, 2)
+        Me.AxSSTabEnterOrder.Name = "AxSSTabEnterOrder"
+        Me.AxSSTabEnterOrder.OcxState = CType(resources.GetObject("AxSSTabEnterOrder.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.AxSSTabEnterOrder.Size = New System.Drawing.Size(352, 174)
+        Me.AxSSTabEnterOrder.TabIndex = 23
+        Me.lblEnterOrder_ID.Location = New System.Drawing.Point(672, 32)
+        Me.lblEnterOrder_ID.Name = "lblEnterOrder_ID"
+        Me.lblEnterOrder_ID.Size = New System.Drawing.Size(72, 24)
+        Me.lblEnterOrder_ID.TabIndex = 24
+        Me.lblEnterOrder_ID.Text = "ID"
+        Me.lblEnterOrder_Price.Location = New System.Drawing.Point(672, 60)
+        Me.lblEnterOrder_Price.Name = "lblEnterOrder_Price"
+        Me.lblEnterOrder_Price.Size = New System.Drawing.Size(72, 24)
+        Me.lblEnterOrder_Price.TabIndex = 25
+        Me.lblEnterOrder_Price.Text = "PRICE"
+        Me.lblEnterOrder_Quantity.Location = New System.Drawing.Point(672, 90)
+        Me.lblEnterOrder_Quantity.Name = "lblEnterOrder_Quantity"
+        Me.lblEnterOrder_Quantity.Size = New System.Drawing.Size(72, 18)
+        Me.lblEnterOrder_Quantity.TabIndex = 26
+        Me.lblEnterOrder_Quantity.Text = "QUANTITY"
+        Me.txtEnterOrder_ID.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtEnterOrder_ID.Location = New System.Drawing.Point(744, 30)
+        Me.txtEnterOrder_ID.Name = "txtEnterOrder_ID"
+        Me.txtEnterOrder_ID.Size = New System.Drawing.Size(88, 22)
+        Me.txtEnterOrder_ID.TabIndex = 27
+        Me.txtEnterOrder_ID.Text = ""
+        Me.txtEnterOrder_Quantity.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtEnterOrder_Quantity.Location = New System.Drawing.Point(744, 89)
+        Me.txtEnterOrder_Quantity.Name = "txtEnterOrder_Quantity"
+        Me.txtEnterOrder_Quantity.Size = New System.Drawing.Size(88, 22)
+        Me.txtEnterOrder_Quantity.TabIndex = 29
+        Me.txtEnterOrder_Quantity.Text = ""
+        Me.VScrollBarEnterOrder_Price.Location = New System.Drawing.Point(832, 52)
+        Me.VScrollBarEnterOrder_Price.Name = "VScrollBarEnterOrder_Price"
+        Me.VScrollBarEnterOrder_Price.Size = New System.Drawing.Size(24, 32)
+        Me.VScrollBarEnterOrder_Price.TabIndex = 30
+        Me.VScrollBarEnterOrder_Quantity.Location = New System.Drawing.Point(832, 84)
+        Me.VScrollBarEnterOrder_Quantity.Name = "VScrollBarEnterOrder_Quantity"
+        Me.VScrollBarEnterOrder_Quantity.Size = New System.Drawing.Size(24, 32)
+        Me.VScrollBarEnterOrder_Quantity.TabIndex = 31
+        Me.btnEnterOrder_Buy.Font = New System.Drawing.Font("Microsoft Sans Serif", 18.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnEnterOrder_Buy.Location = New System.Drawing.Point(672, 128)
+        Me.btnEnterOrder_Buy.Name = "btnEnterOrder_Buy"
+        Me.btnEnterOrder_Buy.Size = New System.Drawing.Size(136, 40)
+        Me.btnEnterOrder_Buy.TabIndex = 32
+        Me.btnEnterOrder_Buy.Text = "BUY"
+        Me.btnEnterOrder_Sell.Font = New System.Drawing.Font("Microsoft Sans Serif", 18.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnEnterOrder_Sell.Location = New System.Drawing.Point(864, 128)
+        Me.btnEnterOrder_Sell.Name = "btnEnterOrder_Sell"
+        Me.btnEnterOrder_Sell.Size = New System.Drawing.Size(136, 40)
+        Me.btnEnterOrder_Sell.TabIndex = 33
+        Me.btnEnterOrder_Sell.Text = "SELL"
+        Me.btnEnterOrder_SearchID.Location = New System.Drawing.Point(834, 30)
+        Me.btnEnterOrder_SearchID.Name = "btnEnterOrder_SearchID"
+        Me.btnEnterOrder_SearchID.Size = New System.Drawing.Size(22, 22)
+        Me.btnEnterOrder_SearchID.TabIndex = 34
+        Me.btnEnterOrder_SearchID.Text = "S"
+        Me.lblEnterOrder_AC.Location = New System.Drawing.Point(864, 36)
+        Me.lblEnterOrder_AC.Name = "lblEnterOrder_AC"
+        Me.lblEnterOrder_AC.Size = New System.Drawing.Size(32, 16)
+        Me.lblEnterOrder_AC.TabIndex = 35
+        Me.lblEnterOrder_AC.Text = "A/C"
+        Me.cboEnterOrder_AC.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cboEnterOrder_AC.Location = New System.Drawing.Point(898, 32)
+        Me.cboEnterOrder_AC.Name = "cboEnterOrder_AC"
+        Me.cboEnterOrder_AC.Size = New System.Drawing.Size(88, 24)
+        Me.cboEnterOrder_AC.TabIndex = 36
+        Me.chkEnterOrder_AO.Enabled = False
+        Me.chkEnterOrder_AO.Location = New System.Drawing.Point(872, 104)
+        Me.chkEnterOrder_AO.Name = "chkEnterOrder_AO"
+        Me.chkEnterOrder_AO.Size = New System.Drawing.Size(128, 16)
+        Me.chkEnterOrder_AO.TabIndex = 38
+        Me.chkEnterOrder_AO.Text = "Auction Order (AO)"
+        Me.btnEnterOrder_Recover.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.btnEnterOrder_Recover.Location = New System.Drawing.Point(912, 2)
+        Me.btnEnterOrder_Recover.Name = "btnEnterOrder_Recover"
+        Me.btnEnterOrder_Recover.Size = New System.Drawing.Size(104, 20)
+        Me.btnEnterOrder_Recover.TabIndex = 39
+        Me.btnEnterOrder_Recover.Text = "Recover Order"
+        Me.btnEnterOrder_SearchAccount.Location = New System.Drawing.Point(992, 34)
+        Me.btnEnterOrder_SearchAccount.Name = "btnEnterOrder_SearchAccount"
+        Me.btnEnterOrder_SearchAccount.Size = New System.Drawing.Size(18, 20)
+        Me.btnEnterOrder_SearchAccount.TabIndex = 40
+        Me.btnEnterOrder_SearchAccount.Text = "S"
+        Me.txtEnterOrder_Price.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtEnterOrder_Price.Location = New System.Drawing.Point(744, 59)
+        Me.txtEnterOrder_Price.Name = "txtEnterOrder_Price"
+    End Sub
+
+#End Region
+End Class
