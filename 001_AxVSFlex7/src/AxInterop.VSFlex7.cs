@@ -1,6 +1,6 @@
 #pragma warning disable 1591
 
-namespace AxVSFlex7 {
+namespace AxVSFlex7N {
     
     /// <summary>
     /// Every delegate here follows the standard .NET event shape of a sender plus one argument

@@ -768,6 +768,11 @@ Public Class Order
     End Sub
 
     '---------------------------------------------------------------------------------------------------------------------------------------
+    ' A Long is an order number, so it is the key: it goes to the String-key overload, never to the position one.
+    Public Shared Function getOrderFromCollections(ByVal futuresType As String, ByVal orderNo As Long, ByVal orderType As Integer) As Order
+        Return getOrderFromCollections(futuresType, CStr(orderNo), orderType)
+    End Function
+
     Public Shared Function getOrderFromCollections(ByVal futuresType As String, ByVal key As String, ByVal orderType As Integer) As Order
         ' Returns Nothing when the key is missing, the lock times out, or the arguments match no
         ' list. Pass the key as a String; an Integer argument binds to the index overload below.
@@ -1293,6 +1298,10 @@ Public Class Order
     End Function
 
     '---------------------------------------------------------------------------------------------------------------------------------------
+    Public Shared Sub removeOrderFromCollections(ByVal futuresType As String, ByVal orderNo As Long, ByVal orderType As Integer)
+        removeOrderFromCollections(futuresType, CStr(orderNo), orderType)
+    End Sub
+
     Public Shared Sub removeOrderFromCollections(ByVal futuresType As String, ByVal key As String, ByVal orderType As Integer)
         ' Removing a key that is not present is swallowed, so the call is then a no-op.
         If futuresType = Order.FUTURESTYPE_LOCAL_FUTURES Then

@@ -13,6 +13,7 @@ Partial Public Class frmMain
 
     Private Sub initComponentsLayouts()
         Try
+            initGridLayouts()
             ContractInformation.fgPriceCurrentContract = ""
 
             With fgBidAndAsk

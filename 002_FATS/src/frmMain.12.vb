@@ -576,7 +576,7 @@ l_next:
     ''' Clicking a data row selects its contract and may fill the order-entry price and quantity
     ''' from the clicked cell. Row 0 is the header and is ignored.
     ''' </summary>
-    Private Sub fgMarketData_ClickEvent(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub fgMarketData_ClickEvent(ByVal sender As Object, ByVal e As System.EventArgs) Handles fgMarketData.ClickEvent
 
         Dim theoPrice As Double
         Dim markup As Integer
@@ -679,7 +679,7 @@ l_next:
     End Sub
 
 
-    Private Sub fgMarketData_SelChange(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub fgMarketData_SelChange(ByVal sender As Object, ByVal e As System.EventArgs) Handles fgMarketData.SelChange
     End Sub
 
 

@@ -256,7 +256,7 @@ Partial Public Class frmMain
 
 #Region "Control Events - Ultra"
 
-    Private Sub AxSSTabOrder_NotDone_ClickEvent(ByVal sender As System.Object, ByVal e As AxTabDlg.DSSTabCtlEvents_ClickEvent)
+    Private Sub AxSSTabOrder_NotDone_ClickEvent(ByVal sender As System.Object, ByVal e As AxTabDlg.DSSTabCtlEvents_ClickEvent) Handles AxSSTabOrder_NotDone.ClickEvent
         ' Clicking the tab that is already selected does nothing. Pull All is enabled only on tab
         ' 0.
         If e.previousTab = AxSSTabOrder_NotDone.Tab Then
@@ -325,19 +325,19 @@ Partial Public Class frmMain
 
 #Region "New Control Events"
 
-    Private Sub chkOrder_AC_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkOrder_AC_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkOrder_AC.CheckedChanged
         fgOrderRefreshMain(True, True, False, True)
     End Sub
 
-    Private Sub chkOrder_MyOrderOnly_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkOrder_MyOrderOnly_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkOrder_MyOrderOnly.CheckedChanged
         fgOrderRefreshMain(True, True, False, True)
     End Sub
 
-    Private Sub chkOrder_DoneOnly_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkOrder_DoneOnly_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkOrder_DoneOnly.CheckedChanged
         fgOrderRefreshMain(False, False, False, True)
     End Sub
 
-    Private Sub txtOrder_AC_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtOrder_AC_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtOrder_AC.KeyPress
         Try
             ' Only letters, digits, Enter and Backspace are accepted.
             If (Not (Char.IsLetterOrDigit(e.KeyChar)) And Not (isEnter(e.KeyChar))) And Not (isBackspace(e.KeyChar)) Then
@@ -365,15 +365,15 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub txtOrder_AC_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtOrder_AC_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtOrder_AC.GotFocus
         txtOrder_AC.SelectAll()
     End Sub
 
-    Private Sub txtOrder_AC_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtOrder_AC_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtOrder_AC.TextChanged
 
     End Sub
 
-    Private Sub txtOrder_AC_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtOrder_AC_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtOrder_AC.DoubleClick
         ' Double-clicking swaps the account filter for the order count label, and
         ' lblOrder_Count_DoubleClick swaps them back.
         If txtOrder_AC.Visible = True Then
@@ -383,7 +383,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub lblOrder_Count_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub lblOrder_Count_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblOrder_Count.DoubleClick
         If txtOrder_AC.Visible = False Then
             txtOrder_AC.Visible = True
             chkOrder_AC.Visible = True
@@ -393,7 +393,7 @@ Partial Public Class frmMain
 
 #End Region
 
-    Private Sub btnOrder_Print_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnOrder_Print_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOrder_Print.Click
         Try
             'print report
             Dim frmPrint As frmPrint = frmPrint.getInstance

@@ -66,6 +66,63 @@ Partial Module modMainForm
         End Try
     End Sub
 
+    '<summary>
+    'When the main order of an OCO is done, this places its two legs for the done quantity, priced
+    'from the done price by the OCO adjustments: a limit order on the OCO side, and a stop-limit
+    'order whose OCOPrice/OCOQuantity let updateStopLimitOCOReferenceNo link it to that limit order
+    '</summary>
+    '<remarks></remarks>
+    Public Sub triggerOCO(ByVal futuresType As String, ByVal referenceNo As Long, ByVal price As Double, ByVal buysell As Short, ByVal executedPrice As Double, ByVal quantity As Long, ByVal account As String)
+
+        Try
+            Dim validatedOCO As OCO = DirectCast(OCOOrderNoMapping.Item(CStr(referenceNo)), OCO)
+            If IsNothing(validatedOCO) OrElse validatedOCO.accountCode <> account Then Exit Sub
+            With validatedOCO
+                ' A SELL OCO puts its limit above the done price and its stop below it; a BUY OCO
+                ' the other way round.
+                Dim sign As Integer = If(.OCOSide = 1, -1, 1)
+                Dim limitOrder As New Order
+                limitOrder.futuresType = futuresType
+                limitOrder.accountNo = account
+                limitOrder.contractCode = .contract
+                limitOrder.buy = .OCOSide
+                limitOrder.price = executedPrice + sign * .OCOLimitPrice
+                limitOrder.orderQuantity = quantity
+                limitOrder.orderType = 2
+
+                Dim stopOrder As New StopLimitOrder
+                stopOrder.futuresType = futuresType
+                stopOrder.account = account
+                stopOrder.conditionContract = .contract
+                stopOrder.conditionPriceType = 2
+                stopOrder.conditionCompare = .OCOSide
+                stopOrder.conditionLimitPrice = executedPrice - sign * .OCOStopPrice
+                stopOrder.orderContract = .contract
+                stopOrder.orderPrice = stopOrder.conditionLimitPrice - sign * .OCOStopLimitPrice
+                stopOrder.orderQuantity = quantity
+                stopOrder.orderBuySell = .OCOSide
+                stopOrder.stopLimitStoredInClient = True
+                stopOrder.OCOPrice = limitOrder.price
+                stopOrder.OCOQuantity = quantity
+                stopOrder.OCOInputBy = loginAccount
+                Try
+                    stopLimitOrdersCheckUniqueCollection.Add(stopOrder, stopOrder.psuedoHash)
+                Catch e As Exception
+                End Try
+                stopLimitOrdersCollection.Add(stopOrder, stopOrder.generateKey)
+                saveStopLimitOrders()
+                addMonitorContract(.contract)
+
+                modFrmMain.sendOrder(False, limitOrder, "NC")
+            End With
+
+            ' The done quantity counts towards the main order, as for withdrawals and rejects.
+            reduceOCOQuantity(futuresType, referenceNo, quantity, account)
+        Catch ex As Exception
+            writeErrorLog("frmMain", "triggerOCO", ex, "", "", False)
+        End Try
+    End Sub
+
 
     '<summary>
     'This function will reduce the OCO quantity of an OCO order. In normal circumstances, when the

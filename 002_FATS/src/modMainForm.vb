@@ -374,8 +374,6 @@ Partial Module modMainForm
 
     Public FrmMain_Load_Finish As Boolean = False
 
-    Public PopUpOrder_Key As Integer = 0
-
 #Region "prevInstance"
 
 #Region "Functions: prevInstance"

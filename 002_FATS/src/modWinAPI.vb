@@ -61,7 +61,7 @@ Module modWinAPI
         Dim aliasName As String
         ' The short form has no spaces, so MCI reads the whole path as one argument after "play".
         cmd = "play " & getShortFileName(filename)
-        aliasName = Nothing ' Use a null string as alias.
+        aliasName = "" ' An empty alias: Mono cannot marshal Nothing as a ByVal String.
         mciSendString(cmd, aliasName, 0, 0)
     End Sub
 End Module

@@ -370,6 +370,18 @@ Public Class frmLauncher
 
 
     Public Sub initGuidanceParameter()
+        If (IO.File.Exists("gifnoc.bew")) Then
+            Try
+                config = New ConfigFile("gifnoc.bew")
+                config.loadFile()
+                Dim guidance As String = config.getValue("GUIDANCE_ADD")
+                If Not IsNothing(guidance) AndAlso guidance.Length > 0 Then
+                    guidanceAddressArray = New String() {guidance}
+                    guidanceAddressDelayPenaltyArray = New Integer() {0}
+                End If
+            Catch ex As Exception
+            End Try
+        End If
 
         Dim wh(guidanceAddressArray.Length - 1) As AutoResetEvent
         Dim conArray(guidanceAddressArray.Length - 1) As System.Threading.Thread
