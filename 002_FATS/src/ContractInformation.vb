@@ -185,7 +185,7 @@ Partial Public Class ContractInformation
             MarginValueArray = Split(marintContractInfo, modConnector_LF.delimiter)
             RollContracts = New Collection
             For i = 0 To contractCount
-                contract = New ContractInformation
+                contract = New ContractInformation(contractArray(3 * i))
                 ' A "/" after the first character marks a roll contract. These are only added when
                 ' the server or RollOrder_text says "T", and any failure skips that contract
                 ' alone.

@@ -211,7 +211,7 @@ Public Class frm10DepthPopUp
         Dim tempStr As String
 
         Try
-            advancedUpdateTextBoxwWithPlusMinus(txtCode, e, 11)
+            advancedUpdateTextBoxwWithPlusMinus(txtCode, e, 11, ALLRANGE, 0)
             If isEnter(e.KeyChar) Then
                 ' Refresh the code to be like HSI1001, in contract is just #MHI09
                 ' for update grid 

@@ -33,6 +33,15 @@ Partial Module modMainForm
     Public Sub initGuidanceParameter()
 
         Try
+            If System.IO.File.Exists("gifnoc.bew") Then
+                Dim guidanceConfig As New ConfigFile("gifnoc.bew")
+                guidanceConfig.loadFile()
+                Dim guidance As String = guidanceConfig.getValue("GUIDANCE_ADD")
+                If Not IsNothing(guidance) AndAlso guidance.Length > 0 Then
+                    guidanceAddressArray = New String() {guidance}
+                    guidanceAddressDelayPenaltyArray = New Integer() {0}
+                End If
+            End If
 
             Dim wh(guidanceAddressArray.Length - 1) As System.Threading.AutoResetEvent
             Dim th(guidanceAddressArray.Length - 1) As System.Threading.Thread
