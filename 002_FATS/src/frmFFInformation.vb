@@ -5,6 +5,10 @@ Public Class frmFFInformation
     Public linkID As Integer = -1
     Public contract As String = "NIL"
 
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
     Private Sub frmFFInformation_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             Me.Text = langString(756) & ": " & contract

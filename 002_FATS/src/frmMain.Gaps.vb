@@ -81,6 +81,7 @@ Partial Public Class frmMain
                 fgFF_PriceRefreshByField(Key, Fid, Value)
             ElseIf conID = connIDLocalFutures OrElse conID = connIDOption Then
                 contract.updateField(ContractInformation.CONTRACT_TYPE_LOCAL_FUTURES, Fid, Value)
+                If Fid = 11 AndAlso chartFinishedInitialized Then BeginInvoke(New Action(Of String, String)(AddressOf chartAddTick), Key, Value)
             Else
                 Return
             End If

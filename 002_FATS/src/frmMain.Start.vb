@@ -48,8 +48,9 @@ Partial Public Class frmMain
             fgStopLimitRefresh()
 
             If isChartEnabled AndAlso UserIsChartEnabled Then
-                initChartCandleObjects()
                 chartFinishedInitialized = True
+                initChartCandleObjects()
+                chartRedraw(chartCurrentContract)
             Else
                 tabMain.TabPages.Remove(tabChart)
             End If
@@ -99,6 +100,4 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub chartRedraw(ByVal contract As String)
-    End Sub
 End Class

@@ -1,0 +1,146 @@
+Imports System.Linq
+Imports System.Reflection
+Imports System.Threading
+Imports FATS
+
+' The foreign futures side through frmMain's handlers, against the stand-ins: the FF price tab,
+' an FF order, the FF positions and equity.
+<Collection("FATS")>
+Public Class ForeignTests
+
+    ' Runs a frmMain handler on the UI thread while a watcher answers every dialog it opens:
+    ' message boxes with Yes, an input box with inputText; returns the message boxes' texts.
+    Private Shared Function run(ByVal handler As String, Optional ByVal inputText As String = Nothing) As String
+        Dim texts As String = ""
+        Dim done As Boolean = False
+        Dim watcher As New Thread(Sub()
+                                      While Not done
+                                          Thread.Sleep(200)
+                                          Try
+                                              modFrmMain.Invoke(Sub()
+                                                                    For Each f As Form In Application.OpenForms
+                                                                        If f.GetType().Name = "MessageBoxForm" Then
+                                                                            For Each fi As FieldInfo In f.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic)
+                                                                                If fi.FieldType Is GetType(String) Then texts &= CStr(fi.GetValue(f)) & "|"
+                                                                            Next
+                                                                            f.DialogResult = DialogResult.Yes
+                                                                            f.Close()
+                                                                            Exit For
+                                                                        ElseIf f.Modal AndAlso f.Controls.OfType(Of TextBox)().Any() Then
+                                                                            f.Controls.OfType(Of TextBox)().First().Text = inputText
+                                                                            f.DialogResult = DialogResult.OK
+                                                                            Exit For
+                                                                        End If
+                                                                    Next
+                                                                End Sub)
+                                          Catch ex As Exception
+                                          End Try
+                                      End While
+                                  End Sub)
+        watcher.IsBackground = True
+        watcher.Start()
+        Try
+            ui(Sub() GetType(frmMain).GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(modFrmMain, {Nothing, EventArgs.Empty}))
+        Finally
+            done = True
+        End Try
+        Return texts
+    End Function
+
+    Private Shared Function gridHas(ByVal grid As AxVSFlex7N.AxVSFlexGrid, ByVal ParamArray cells() As String) As Boolean
+        For r As Integer = 1 To grid.Rows - 1
+            Dim ok As Boolean = True
+            For i As Integer = 0 To cells.Length - 1 Step 2
+                If grid.get_TextMatrix(r, CInt(cells(i))) <> cells(i + 1) Then ok = False
+            Next
+            If ok Then Return True
+        Next
+        Return False
+    End Function
+
+    Private Shared Sub startFFPrices()
+        FatsSession.Open()
+        If Not AllowFFMonitor Then run("butRecFFPrice_Click")
+    End Sub
+
+    ' A buy of 1 ESZ6 for FABC123 at a price of this run through the order panel, left unfilled.
+    Private Shared Function placeBuy() As String
+        Dim price As String = (4000 + ((DateTime.Now.Ticks \ 10000000) Mod 4000) * 0.25).ToString(Globalization.CultureInfo.InvariantCulture)
+        ui(Sub()
+               modFrmMain.txtEnterOrder_ID.Text = "ESZ6"
+               modFrmMain.cboEnterOrder_AC.Text = "FABC123"
+               modFrmMain.txtEnterOrder_Price.Text = price
+               modFrmMain.txtEnterOrder_Quantity.Text = "1"
+               modFrmMain.AxSSTabOrder_NotDoneFF.Tab = 1
+           End Sub)
+        Assert.Equal("", run("btnEnterOrder_Buy_Click"))
+        Return price
+    End Function
+
+    <Fact>
+    Public Sub MarketPricesShownFromFeed()
+        startFFPrices()
+        ui(Sub() modFrmMain.cboFF_DefaultMarket.SelectedItem = "SIMEX")
+        run("btnFF_ShowDefault_Click")
+        Assert.True(uiGet(Function() gridHas(modFrmMain.fgFF_Price, "0", "SIMEX", "1", "CNZ06") AndAlso Not gridHas(modFrmMain.fgFF_Price, "1", "ESZ6")))
+        feed("SIMEXFeeder" & vbTab & "[SIMEX]CNZ06R" & vbTab & "9" & vbTab & "13456", "SIMEXFeeder" & vbTab & "[SIMEX]CNZ06R" & vbTab & "5" & vbTab & "13455")
+        Assert.True(waitUntil(Function() gridHas(modFrmMain.fgFF_Price, "1", "CNZ06", "3", "13455", "6", "13456")))
+    End Sub
+
+    <Fact>
+    Public Sub UserPageSetAndShown()
+        startFFPrices()
+        ui(Sub() modFrmMain.cboFF_Pages.SelectedIndex = 5)
+        run("btnFF_SetUser_Click", "cnz06, ESZ6")
+        Assert.Equal({"CNZ06", "ESZ6"}, userDefinedFFContracts(5).Cast(Of String)().ToArray())
+        Assert.True(File.Exists(Path.Combine(Application.StartupPath, "DEALER1", "definedFFContracts6.txt")))
+        Assert.True(uiGet(Function() modFrmMain.fgFF_Price.Rows = 3 AndAlso gridHas(modFrmMain.fgFF_Price, "1", "CNZ06") AndAlso gridHas(modFrmMain.fgFF_Price, "1", "ESZ6")))
+        run("btnFF_ShowDefault_Click")
+    End Sub
+
+    <Fact>
+    Public Sub OrderPlacedListedAndFilled()
+        startFFPrices()
+        Dim saved() As Boolean = {orderRequireDoneNotification, orderRequireConfirmation, orderRequireCheckDuplicate, orderRequireCheckDeviation}
+        Try
+            orderRequireConfirmation = False : orderRequireCheckDuplicate = False : orderRequireCheckDeviation = False
+            orderRequireDoneNotification = True
+            Dim price As String = placeBuy()
+            Assert.True(waitUntil(Function() gridHas(modFrmMain.fgOrder_NotDoneFF, "0", "FABC123", "1", "ESZ6", "7", price)))
+            feed("PATSFeeder" & vbTab & "[CME]ESZ6R" & vbTab & "6" & vbTab & price)
+            Assert.True(waitUntil(Function() gridHas(modFrmMain.fgOrder_DoneFF, "1", "ESZ6", "4", price) AndAlso Not gridHas(modFrmMain.fgOrder_NotDoneFF, "1", "ESZ6", "7", price)))
+            Assert.True(waitUntil(Function() Application.OpenForms.OfType(Of frmOrderDoneNotification)().Any()))
+            ui(Sub() Application.OpenForms.OfType(Of frmOrderDoneNotification)().ToList().ForEach(Sub(f) f.Close()))
+        Finally
+            orderRequireDoneNotification = saved(0) : orderRequireConfirmation = saved(1) : orderRequireCheckDuplicate = saved(2) : orderRequireCheckDeviation = saved(3)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PositionsAndEquityShownAfterFill()
+        startFFPrices()
+        ui(Sub() modFrmMain.cboFFP_AvgAC.Text = "FABC123")
+        run("btnFFP_AvgDisplay_Click")
+        Assert.True(uiGet(Function() gridHas(modFrmMain.fgFFP_Equity, "0", "USD")))
+        Dim net As Func(Of Integer) = Function()
+                                          Dim g As AxVSFlex7N.AxVSFlexGrid = modFrmMain.fgFFP_Position
+                                          For r As Integer = 1 To g.Rows - 1
+                                              If g.get_TextMatrix(r, 1) = "ESZ6" Then Return CInt(g.get_TextMatrix(r, 5))
+                                          Next
+                                          Return 0
+                                      End Function
+        Dim before As Integer = uiGet(net)
+        Dim saved() As Boolean = {orderRequireDoneNotification, orderRequireConfirmation, orderRequireCheckDuplicate, orderRequireCheckDeviation}
+        Try
+            orderRequireConfirmation = False : orderRequireCheckDuplicate = False : orderRequireCheckDeviation = False
+            orderRequireDoneNotification = False
+            Dim price As String = placeBuy()
+            Assert.True(waitUntil(Function() gridHas(modFrmMain.fgOrder_NotDoneFF, "1", "ESZ6", "7", price)))
+            feed("PATSFeeder" & vbTab & "[CME]ESZ6R" & vbTab & "6" & vbTab & price)
+            Assert.True(waitUntil(Function() net() = before + 1))
+            Assert.True(uiGet(Function() gridHas(modFrmMain.fgFFP_Equity, "0", "USD") AndAlso modFrmMain.fgFFP_Equity.get_TextMatrix(1, 4) <> "0"))
+        Finally
+            orderRequireDoneNotification = saved(0) : orderRequireConfirmation = saved(1) : orderRequireCheckDuplicate = saved(2) : orderRequireCheckDeviation = saved(3)
+        End Try
+    End Sub
+End Class

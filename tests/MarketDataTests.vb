@@ -1,0 +1,176 @@
+Imports System.Reflection
+Imports System.Threading
+Imports FATS
+
+' Market data pages, average price, settings, 20-price depth, option prices and the margin table,
+' through frmMain's handlers and the modules against the stand-ins.
+<Collection("FATS")>
+Public Class MarketDataTests
+
+    Private Shared Sub click(ByVal handler As String)
+        modFrmMain.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(modFrmMain, {Nothing, EventArgs.Empty})
+    End Sub
+
+    Private Shared Function gridHas(ByVal fg As AxVSFlex7N.AxVSFlexGrid, ByVal ParamArray cells() As String) As Boolean
+        For r As Integer = 1 To fg.Rows - 1
+            Dim ok As Boolean = True
+            For c As Integer = 0 To cells.Length - 1
+                If cells(c) IsNot Nothing AndAlso fg.get_TextMatrix(r, c) <> cells(c) Then ok = False
+            Next
+            If ok Then Return True
+        Next
+        Return False
+    End Function
+
+    ' Runs the action on the UI thread while a watcher types text into the first dialog with a
+    ' text box (the InputBox) and presses its OK button.
+    Private Shared Sub typeIntoDialog(ByVal text As String, ByVal action As Action)
+        Dim done As Boolean = False
+        Dim watcher As New Thread(Sub()
+                                      While Not done
+                                          Thread.Sleep(200)
+                                          Try
+                                              modFrmMain.Invoke(Sub()
+                                                                    For Each f As Form In Application.OpenForms
+                                                                        If f Is modFrmMain Then Continue For
+                                                                        Dim boxes As New List(Of Control)
+                                                                        Dim stack As New Stack(Of Control)(f.Controls.Cast(Of Control))
+                                                                        While stack.Count > 0
+                                                                            Dim c As Control = stack.Pop()
+                                                                            boxes.Add(c)
+                                                                            For Each cc As Control In c.Controls : stack.Push(cc) : Next
+                                                                        End While
+                                                                        Dim tb As TextBox = boxes.OfType(Of TextBox).FirstOrDefault()
+                                                                        If tb Is Nothing Then Continue For
+                                                                        tb.Text = text
+                                                                        Dim ok As Button = boxes.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.OK OrElse b.Text = "OK")
+                                                                        If ok IsNot Nothing Then ok.PerformClick() Else f.DialogResult = DialogResult.OK
+                                                                        done = True
+                                                                        Exit For
+                                                                    Next
+                                                                End Sub)
+                                          Catch ex As Exception
+                                          End Try
+                                      End While
+                                  End Sub)
+        watcher.IsBackground = True
+        watcher.Start()
+        Try
+            ui(action)
+        Finally
+            done = True
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UserPageIsSetSavedAndShown()
+        FatsSession.Open()
+        ui(Sub() modFrmMain.cboMarketData_Pages.SelectedIndex = 1)
+        typeIntoDialog("hsif7, HHIF7", Sub() click("btnMarketData_SetUser_Click"))
+        Assert.Equal({"HSIF7", "HHIF7"}, File.ReadAllLines(Path.Combine(Application.StartupPath, "DEALER1", "definedContracts2.txt")))
+        Assert.True(uiGet(Function() modFrmMain.fgMarketData.Rows = 3 AndAlso gridHas(modFrmMain.fgMarketData, "HSIF7") AndAlso gridHas(modFrmMain.fgMarketData, "HHIF7")))
+        ui(Sub() click("btnMarketData_ShowDefault_Click"))
+        loadUserDefinedContracts()
+        ui(Sub() click("btnMarketData_ShowUser_Click"))
+        Assert.True(uiGet(Function() modFrmMain.fgMarketData.Rows = 3 AndAlso gridHas(modFrmMain.fgMarketData, "HSIF7")))
+        ui(Sub() click("btnMarketData_ShowDefault_Click"))
+    End Sub
+
+    <Fact>
+    Public Sub AveragePriceShowsAFilledPositionAndRefusesAnUnknownAccount()
+        FatsSession.Open()
+        ui(Sub() modFrmMain.cboMarketData_AvgAC.Text = "ABC123")
+        answer(DialogResult.Yes, Sub() click("btnMarketData_AvgDisplay_Click"))
+        Assert.Equal("ABC123", AccountInformation.currentAccountString)
+        ' A fill on the shown account reloads its positions.
+        Dim no As Long = modConnector_LF.getInstance().InputOrder("ABC123", "HSIZ6", "Z", "6", "HSIZ6", 1, 25100, 1, "AE01", 1, "DEALER1", 1, "pw", 1, Guid.NewGuid().ToString(), "NC")
+        Assert.True(no > 0)
+        feed("HKFEFeed" & vbTab & "HSIZ6" & vbTab & "23" & vbTab & "25050")
+        Assert.True(waitUntil(Function() gridHas(modFrmMain.fgMarketData_Avg, "HSIZ6") AndAlso CInt(modFrmMain.fgMarketData_Avg.get_TextMatrix(1, 1)) >= 1, 30000))
+        ui(Sub() modFrmMain.cboMarketData_AvgAC.Text = "NOSUCH1")
+        Assert.Contains(langString(14), answer(DialogResult.OK, Sub() click("btnMarketData_AvgDisplay_Click")))
+    End Sub
+
+    <Fact>
+    Public Sub SettingsAreSavedAndReloadedAndMarkupAbove100IsRefused()
+        FatsSession.Open()
+        ui(Sub()
+               modFrmMain.txtSettings_DefaultQuantity.Text = "3"
+               modFrmMain.chkSettings_MarkUp.Checked = True
+               modFrmMain.txtSettings_Markup.Text = "7"
+               click("btnSettings_Set_Click")
+           End Sub)
+        Assert.Equal("3", uiGet(Function() modFrmMain.txtEnterOrder_Quantity.Text))
+        orderDefaultQuantity = 1 : orderMarkup = 0
+        loadUserSettings()
+        Assert.Equal(3, orderDefaultQuantity)
+        Assert.Equal(7.0, orderMarkup)
+        ui(Sub() modFrmMain.txtSettings_Markup.Text = "150")
+        Assert.Contains(langString(950), answer(DialogResult.OK, Sub() click("btnSettings_Set_Click")))
+        Assert.Equal(7.0, orderMarkup)
+        ui(Sub()
+               modFrmMain.txtSettings_DefaultQuantity.Text = "1"
+               modFrmMain.chkSettings_MarkUp.Checked = False
+               click("btnSettings_Set_Click")
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TwentyPriceDepthFillsFromTheFeed()
+        FatsSession.Open()
+        ui(Sub()
+               modFrmMain.cbo20PriceDepth_Contract.SelectedItem = "HSIZ6"
+               click("btn20PriceDepth_Connect_Click")
+           End Sub)
+        feed("HKFE20PD" & vbTab & "HSIZ6" & vbTab & "301" & vbTab & "24990",
+             "HKFE20PD" & vbTab & "HSIZ6" & vbTab & "401" & vbTab & "12",
+             "HKFE20PD" & vbTab & "HSIZ6" & vbTab & "601" & vbTab & "25000",
+             "HKFE20PD" & vbTab & "HSIZ6" & vbTab & "901" & vbTab & "30",
+             "HKFE20PD" & vbTab & "HSIZ6" & vbTab & "902" & vbTab & "10")
+        Assert.True(waitUntil(Function() modFrmMain.fg20PriceDepth.Rows > 2 AndAlso modFrmMain.fg20PriceDepth.get_TextMatrix(2, 2) = "24990" AndAlso modFrmMain.fg20PriceDepth.get_TextMatrix(2, 3) = "25000"))
+        Assert.True(waitUntil(Function() modFrmMain.lbl20PriceDepth_PowerBarBid.Width > modFrmMain.lbl20PriceDepth_PowerBarAsk.Width))
+        ui(Sub() click("btn20PriceDepth_Remove_Click"))
+        Assert.Equal(1, uiGet(Function() modFrmMain.fg20PriceDepth.Rows))
+    End Sub
+
+    <Fact>
+    Public Sub OptionGridTheoreticalPriceAndImpliedVolatilityInvertIt()
+        FatsSession.Open()
+        ui(Sub()
+               modFrmMain.cboOpt_Cont.SelectedItem = "HSI"
+               modFrmMain.cboOpt_MonthYear.SelectedIndex = 0
+               click("btnOpt_Show_Click")
+           End Sub)
+        feed("HKFEFeed" & vbTab & "HSIZ6" & vbTab & "11" & vbTab & "25000")
+        Assert.True(waitUntil(Function() ContractInformation.getActiveContract("HSIZ6") IsNot Nothing AndAlso ContractInformation.getActiveContract("HSIZ6").contractLast = 25000))
+        ui(Sub() click("btnOpt_Show_Click"))
+        Dim strike As String = uiGet(Function() modFrmMain.fgOpt_PriceGrid.get_TextMatrix(12, 6))
+        Dim theo As Double = CDbl(uiGet(Function() modFrmMain.fgOpt_PriceGrid.get_TextMatrix(12, 0)))
+        Dim expiry As Date = ContractInformation.findExpiredDate(uiGet(Function() modFrmMain.fgOpt_PriceGrid.get_TextMatrix(12, 13)))
+        Assert.Equal("25000", strike)
+        tDate = expiry
+        OPInitialize(Today)
+        SP = 25000 : XP = 25000
+        Assert.Equal(Math.Round(OPriceBS("C", 0.2), 1), theo)
+        Assert.InRange(impliedVolatility(25000, 25000, "C", expiry, OPriceBS("C", 0.2)), 0.199, 0.201)
+        ui(Sub() click("btnOpt_Clear_Click"))
+        Assert.Equal(2, uiGet(Function() modFrmMain.fgOpt_PriceGrid.Rows))
+    End Sub
+
+    <Fact>
+    Public Sub MarginTableListsTheStandInsMargins()
+        FatsSession.Open()
+        ui(Sub() click("btnMarginTable_Click"))
+        Dim fg As AxVSFlex7N.AxVSFlexGrid = frmMarginTable.getInstance().fgMagin_Table
+        Assert.True(waitUntil(Function() gridHas(fg, "HSIZ6") AndAlso gridHas(fg, "MCHZ6")))
+        Dim text As String = uiGet(Function()
+                                       Dim s As String = ""
+                                       For r As Integer = 0 To fg.Rows - 1
+                                           For k As Integer = 0 To fg.Cols - 1 : s &= fg.get_TextMatrix(r, k) & "|" : Next
+                                       Next
+                                       Return s
+                                   End Function)
+        Assert.Contains("150000", text.Replace(",", ""))
+        ui(Sub() frmMarginTable.getInstance().Close())
+    End Sub
+End Class
