@@ -9,39 +9,9 @@ Imports FATS
 <Collection("FATS")>
 Public Class AlertStopTests
 
-    ' Runs a frmMain handler (Private) on the UI thread while every message box it opens is
-    ' answered with result; returns the message boxes' texts.
+    ' Runs a frmMain handler on the UI thread, answering its message boxes with result; returns their texts.
     Private Shared Function run(ByVal handler As String, ByVal sender As Object, Optional ByVal result As DialogResult = DialogResult.Yes) As String
-        Dim texts As String = ""
-        Dim done As Boolean = False
-        Dim watcher As New Thread(Sub()
-                                      While Not done
-                                          Thread.Sleep(200)
-                                          Try
-                                              modFrmMain.Invoke(Sub()
-                                                                    For Each f As Form In Application.OpenForms
-                                                                        If f.GetType().Name = "MessageBoxForm" Then
-                                                                            For Each fi As FieldInfo In f.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic)
-                                                                                If fi.FieldType Is GetType(String) Then texts &= CStr(fi.GetValue(f)) & "|"
-                                                                            Next
-                                                                            f.DialogResult = result
-                                                                            f.Close()
-                                                                            Exit For
-                                                                        End If
-                                                                    Next
-                                                                End Sub)
-                                          Catch ex As Exception
-                                          End Try
-                                      End While
-                                  End Sub)
-        watcher.IsBackground = True
-        watcher.Start()
-        Try
-            ui(Sub() GetType(frmMain).GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(modFrmMain, {sender, EventArgs.Empty}))
-        Finally
-            done = True
-        End Try
-        Return texts
+        Return If(answer(result, Sub() invokeHandler(modFrmMain, handler, sender)), "")
     End Function
 
     Private Shared Function settingsFile(ByVal name As String) As String

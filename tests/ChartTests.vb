@@ -6,7 +6,7 @@ Imports FATS
 Public Class ChartTests
 
     Private Sub invoke(ByVal name As String)
-        modFrmMain.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(modFrmMain, New Object() {Nothing, EventArgs.Empty})
+        invokeHandler(modFrmMain, name)
     End Sub
 
     <Fact>

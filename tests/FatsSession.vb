@@ -69,28 +69,19 @@ Public Module FatsSession
     End Sub
 
     ''' <summary>
-    ''' Runs the action on the UI thread while a watcher closes the first message box it opens with
-    ''' the given result; returns that message box's text (Nothing when none opened).
+    ''' Runs the action on the UI thread while a watcher answers every message box it opens with
+    ''' the given result, and a modal input box with inputText; returns the message boxes' captions
+    ''' and texts, each followed by "|" (Nothing when none opened). The watcher is waited for, so it
+    ''' cannot answer the next test's box.
     ''' </summary>
-    Public Function answer(ByVal result As DialogResult, ByVal action As Action) As String
+    Public Function answer(ByVal result As DialogResult, ByVal action As Action, Optional ByVal inputText As String = Nothing) As String
         Dim text As String = Nothing
         Dim done As Boolean = False
         Dim watcher As New Thread(Sub()
                                       While Not done
                                           Thread.Sleep(200)
                                           Try
-                                              modFrmMain.Invoke(Sub()
-                                                                    For Each f As Form In Application.OpenForms
-                                                                        If f.GetType().Name = "MessageBoxForm" AndAlso IsNothing(text) Then
-                                                                            text = f.Text
-                                                                            For Each fi As Reflection.FieldInfo In f.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-                                                                                If fi.FieldType Is GetType(String) Then text &= " " & CStr(fi.GetValue(f))
-                                                                            Next
-                                                                            f.DialogResult = result
-                                                                            f.Close()
-                                                                        End If
-                                                                    Next
-                                                                End Sub)
+                                              modFrmMain.Invoke(Sub() answerOpenDialog(result, inputText, text))
                                           Catch ex As Exception
                                           End Try
                                       End While
@@ -105,4 +96,28 @@ Public Module FatsSession
         End Try
         Return text
     End Function
+
+    Private Sub answerOpenDialog(ByVal result As DialogResult, ByVal inputText As String, ByRef text As String)
+        For Each f As Form In Application.OpenForms
+            If f.GetType().Name = "MessageBoxForm" Then
+                text &= f.Text
+                For Each fi As Reflection.FieldInfo In f.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                    If fi.FieldType Is GetType(String) Then text &= " " & CStr(fi.GetValue(f))
+                Next
+                text &= "|"
+                f.DialogResult = result
+                f.Close()
+                Exit For
+            ElseIf Not IsNothing(inputText) AndAlso f.Modal AndAlso f.Controls.OfType(Of TextBox)().Any() Then
+                f.Controls.OfType(Of TextBox)().First().Text = inputText
+                f.DialogResult = DialogResult.OK
+                Exit For
+            End If
+        Next
+    End Sub
+
+    ' Calls a handler of target (Private ones too) with sender and e (EventArgs.Empty by default).
+    Public Sub invokeHandler(ByVal target As Object, ByVal handler As String, Optional ByVal sender As Object = Nothing, Optional ByVal e As EventArgs = Nothing)
+        target.GetType().GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Invoke(target, {sender, If(e, EventArgs.Empty)})
+    End Sub
 End Module

@@ -8,43 +8,10 @@ Imports FATS
 <Collection("FATS")>
 Public Class ForeignTests
 
-    ' Runs a frmMain handler on the UI thread while a watcher answers every dialog it opens:
-    ' message boxes with Yes, an input box with inputText; returns the message boxes' texts.
+    ' Runs a frmMain handler on the UI thread, answering message boxes with Yes and an input box
+    ' with inputText; returns the message boxes' texts.
     Private Shared Function run(ByVal handler As String, Optional ByVal inputText As String = Nothing) As String
-        Dim texts As String = ""
-        Dim done As Boolean = False
-        Dim watcher As New Thread(Sub()
-                                      While Not done
-                                          Thread.Sleep(200)
-                                          Try
-                                              modFrmMain.Invoke(Sub()
-                                                                    For Each f As Form In Application.OpenForms
-                                                                        If f.GetType().Name = "MessageBoxForm" Then
-                                                                            For Each fi As FieldInfo In f.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic)
-                                                                                If fi.FieldType Is GetType(String) Then texts &= CStr(fi.GetValue(f)) & "|"
-                                                                            Next
-                                                                            f.DialogResult = DialogResult.Yes
-                                                                            f.Close()
-                                                                            Exit For
-                                                                        ElseIf f.Modal AndAlso f.Controls.OfType(Of TextBox)().Any() Then
-                                                                            f.Controls.OfType(Of TextBox)().First().Text = inputText
-                                                                            f.DialogResult = DialogResult.OK
-                                                                            Exit For
-                                                                        End If
-                                                                    Next
-                                                                End Sub)
-                                          Catch ex As Exception
-                                          End Try
-                                      End While
-                                  End Sub)
-        watcher.IsBackground = True
-        watcher.Start()
-        Try
-            ui(Sub() GetType(frmMain).GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(modFrmMain, {Nothing, EventArgs.Empty}))
-        Finally
-            done = True
-        End Try
-        Return texts
+        Return If(answer(DialogResult.Yes, Sub() invokeHandler(modFrmMain, handler), inputText), "")
     End Function
 
     Private Shared Function gridHas(ByVal grid As AxVSFlex7N.AxVSFlexGrid, ByVal ParamArray cells() As String) As Boolean

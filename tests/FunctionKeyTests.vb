@@ -7,7 +7,7 @@ Imports FATS
 Public Class FunctionKeyTests
 
     Private Shared Sub invoke(ByVal target As Object, ByVal handler As String, ByVal args As EventArgs)
-        target.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {Nothing, args})
+        invokeHandler(target, handler, Nothing, args)
     End Sub
 
     ' The dialog, shown without blocking, for its own handlers.

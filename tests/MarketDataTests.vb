@@ -8,7 +8,7 @@ Imports FATS
 Public Class MarketDataTests
 
     Private Shared Sub click(ByVal handler As String)
-        modFrmMain.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(modFrmMain, {Nothing, EventArgs.Empty})
+        invokeHandler(modFrmMain, handler)
     End Sub
 
     Private Shared Function gridHas(ByVal fg As AxVSFlex7N.AxVSFlexGrid, ByVal ParamArray cells() As String) As Boolean

@@ -7,41 +7,9 @@ Imports FATS
 <Collection("FATS")>
 Public Class OrderTests
 
-    ' Runs a Private handler of target on the UI thread while every message box it opens is
-    ' answered with result; returns the message boxes' texts. The watcher is waited for, so it
-    ' cannot close the next test's box.
+    ' Runs a handler of target on the UI thread, answering its message boxes with result; returns their texts.
     Private Shared Function run(ByVal target As Object, ByVal handler As String, Optional ByVal result As DialogResult = DialogResult.Yes) As String
-        Dim texts As String = ""
-        Dim done As Boolean = False
-        Dim watcher As New Thread(Sub()
-                                      While Not done
-                                          Thread.Sleep(200)
-                                          Try
-                                              modFrmMain.Invoke(Sub()
-                                                                    For Each f As Form In Application.OpenForms
-                                                                        If f.GetType().Name = "MessageBoxForm" Then
-                                                                            For Each fi As FieldInfo In f.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic)
-                                                                                If fi.FieldType Is GetType(String) Then texts &= CStr(fi.GetValue(f)) & "|"
-                                                                            Next
-                                                                            f.DialogResult = result
-                                                                            f.Close()
-                                                                            Exit For
-                                                                        End If
-                                                                    Next
-                                                                End Sub)
-                                          Catch ex As Exception
-                                          End Try
-                                      End While
-                                  End Sub)
-        watcher.IsBackground = True
-        watcher.Start()
-        Try
-            ui(Sub() target.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {Nothing, EventArgs.Empty}))
-        Finally
-            done = True
-            watcher.Join()
-        End Try
-        Return texts
+        Return If(answer(result, Sub() invokeHandler(target, handler)), "")
     End Function
 
     Private Shared Function findOrder(ByVal coll As Integer, ByVal contract As String, ByVal price As Double) As Order
