@@ -9,11 +9,9 @@ export SLCSTUB_FEED=$PWD/stubs/bin/feed.txt MONO_IOMAP=all LANG=C.UTF-8 MONO_CON
 rm -rf "$STUB_UPDATES"
 bash stubs/start-host.sh
 trap 'kill $(cat stubs/bin/host.pid) 2>/dev/null || true' EXIT
-# Each test class runs in a test process of its own (FATS's state is process-wide); a class that
-# fails is run once more, and fails the run when it fails again.
+# Each test class runs in a test process of its own (FATS's state is process-wide).
 failed=0
 for c in $(cd tests && ls *Tests.vb | sed 's/\.vb$//'); do
-  run="timeout 600 xvfb-run -a dotnet test tests -c Release --no-build -v q --filter FullyQualifiedName~FATS.Tests.$c. --logger console;verbosity=normal"
-  $run || { echo "$c failed; running it once more"; $run; } || failed=1
+  timeout 600 xvfb-run -a dotnet test tests -c Release --no-build -v q --filter FullyQualifiedName~FATS.Tests.$c. --logger "console;verbosity=normal" || failed=1
 done
 exit $failed

@@ -21,6 +21,7 @@ Public Module FatsSession
         File.WriteAllText("gifnoc.bew", "SOAP_ADD = " & stubUrl & "ATrader/RM.asmx" & vbLf & "SOAP_ADD_FF = " & stubUrl & "ATrader/RMFF.asmx" & vbLf & "GUIDANCE_ADD = " & stubUrl & "ats/fatsip.asp" & vbLf)
         File.WriteAllText("WDSIP.CFG", "WDSIP = 127.0.0.1" & vbLf)
         FrmMain_Load_Finish = False
+        WindowsFormsSynchronizationContext.AutoInstall = False   ' as Sub Main does
         ' A new start, as a new process has it: no contract is monitored yet.
         ContractInformation.activeContractsColl = Nothing
         loadGlobalSettings()

@@ -82,4 +82,32 @@ Public Class ForeignTests
             orderRequireDoneNotification = saved(0) : orderRequireConfirmation = saved(1) : orderRequireCheckDuplicate = saved(2) : orderRequireCheckDeviation = saved(3)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub PositionsAndEquityShownAfterFill()
+        startFFPrices()
+        ui(Sub() modFrmMain.cboFFP_AvgAC.Text = "FABC123")
+        run("btnFFP_AvgDisplay_Click")
+        Assert.True(uiGet(Function() gridHas(modFrmMain.fgFFP_Equity, "0", "USD")))
+        Dim net As Func(Of Integer) = Function()
+                                          Dim g As AxVSFlex7N.AxVSFlexGrid = modFrmMain.fgFFP_Position
+                                          For r As Integer = 1 To g.Rows - 1
+                                              If g.get_TextMatrix(r, 1) = "ESZ6" Then Return CInt(g.get_TextMatrix(r, 5))
+                                          Next
+                                          Return 0
+                                      End Function
+        Dim before As Integer = uiGet(net)
+        Dim saved() As Boolean = {orderRequireDoneNotification, orderRequireConfirmation, orderRequireCheckDuplicate, orderRequireCheckDeviation}
+        Try
+            orderRequireConfirmation = False : orderRequireCheckDuplicate = False : orderRequireCheckDeviation = False
+            orderRequireDoneNotification = False
+            Dim price As String = placeBuy()
+            Assert.True(waitUntil(Function() gridHas(modFrmMain.fgOrder_NotDoneFF, "1", "ESZ6", "7", price)))
+            feed("PATSFeeder" & vbTab & "[CME]ESZ6R" & vbTab & "6" & vbTab & price)
+            Assert.True(waitUntil(Function() net() = before + 1))
+            Assert.True(uiGet(Function() gridHas(modFrmMain.fgFFP_Equity, "0", "USD") AndAlso modFrmMain.fgFFP_Equity.get_TextMatrix(1, 4) <> "0"))
+        Finally
+            orderRequireDoneNotification = saved(0) : orderRequireConfirmation = saved(1) : orderRequireCheckDuplicate = saved(2) : orderRequireCheckDeviation = saved(3)
+        End Try
+    End Sub
 End Class

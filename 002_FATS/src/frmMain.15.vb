@@ -400,7 +400,6 @@ Partial Public Class frmMain
 
     Private Sub txtEnterOrder_Price_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtEnterOrder_Price.KeyPress
         Try
-            If txtEnterOrder_Price.ReadOnly Then eventArgs.Handled = True : Exit Sub
             If ContractInformation.getContractTradeType(Me.txtEnterOrder_ID.Text) = 1 Then
                 ' A code with "/" after its first character uses a different stepping mode from
                 ' plain futures codes.
@@ -423,7 +422,6 @@ Partial Public Class frmMain
 
     Private Sub txtEnterOrder_Price_MouseWheel(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles txtEnterOrder_Price.MouseWheel
         Try
-            If txtEnterOrder_Price.ReadOnly Then Exit Sub
             ' Price wheel stepping follows the enabledMouseWheel setting. Quantity wheel stepping
             ' below does not check it.
             If enabledMouseWheel = True Then

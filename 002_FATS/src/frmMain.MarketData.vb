@@ -225,6 +225,15 @@ Partial Public Class frmMain
     Private Sub txtSettings_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSettings_DefaultQuantity.TextChanged, txtSettings_Markup.TextChanged, txtSettings_PromptPrice.TextChanged
     End Sub
 
+    Private Sub txtSettings_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles txtSettings_DefaultQuantity.MouseWheel, txtSettings_Markup.MouseWheel, txtSettings_PromptPrice.MouseWheel
+        Try
+            Dim txt As TextBox = DirectCast(sender, TextBox)
+            If enabledMouseWheel AndAlso Not txt.ReadOnly Then updateTextBoxByWheel(txt, e, If(txt Is txtSettings_DefaultQuantity, 21, 22), 1)
+        Catch ex As Exception
+            writeErrorLog("frmMain", "txtSettings_MouseWheel", ex, "", "", False)
+        End Try
+    End Sub
+
     ' Validates and saves the order settings; the enter-order panel follows the markup.
     Private Sub btnSettings_Set_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSettings_Set.Click
         Try

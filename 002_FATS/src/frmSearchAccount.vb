@@ -35,7 +35,9 @@ Public Class frmSearchAccount
             End If
             initComponentsLanguage()
             For Each acc As AccountInformation In AccountInformation.accountsCollection
-                lvAccount.Items.Add(New ListViewItem(New String() {acc.accountCode, acc.name, acc.telephone}))
+                Dim phone As String = AccountInformation.getTelephoneNumber(acc.accountCode)
+                If phone = "" Then phone = AccountInformation.getMobileNumber(acc.accountCode)
+                lvAccount.Items.Add(New ListViewItem(New String() {acc.accountCode, acc.name, phone}))
             Next
         Catch ex As Exception
             writeErrorLog("frmSearchAccount", "frmSearchAccount_Load", ex, "", "", False)

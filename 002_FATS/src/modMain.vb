@@ -9,6 +9,9 @@ Module modMain
 
     <STAThread()>
     Public Sub Main()
+        ' On Mono, a web-service call made on a thread with the Windows Forms synchronization context
+        ' can hang until its timeout while another thread calls a service too; no context is installed.
+        WindowsFormsSynchronizationContext.AutoInstall = False
         Application.EnableVisualStyles()
         If prevInstance() Then
             MessageBox.Show("FATS.NET is already running!", "FATS.NET", MessageBoxButtons.OK, MessageBoxIcon.Warning)

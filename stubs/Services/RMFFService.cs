@@ -11,9 +11,9 @@ public class RMFFService : WebService {
 
   [WebMethod] public string CheckLogin(string loginAccount, string password, string computerName) { return RMService.Login(loginAccount, password, computerName); }
   [WebMethod] public string FFGetHeartBeat() { return "T"; }
-  // code, name, AE code, account type + order flag.
+  // code, name, AE code, account type + order flag (T when the account has FF orders).
   [WebMethod] public string FFGetAcct(string loginAccountFF, int userType) {
-    return J(Broker.Accounts("FFACCOUNT", loginAccountFF).Select(a => a[1] + D + a[3] + D + a[4] + D + a[2] + "T"));
+    lock (Broker.L) return J(Broker.Accounts("FFACCOUNT", loginAccountFF).Select(a => a[1] + D + a[3] + D + a[4] + D + a[2] + (Broker.Orders.Any(o => o.FF && o.Acct == a[1]) ? "T" : "F")));
   }
   [WebMethod] public string FFGetDoneOrderInfo(string loginAccountFF, int userType) {
     return J(Broker.Accounts("FFACCOUNT", loginAccountFF).Select(a => a[1] + D + a[3] + D + a[5]));
