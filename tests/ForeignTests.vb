@@ -76,7 +76,7 @@ Public Class ForeignTests
             Assert.True(waitUntil(Function() gridHas(modFrmMain.fgOrder_NotDoneFF, "0", "FABC123", "1", "ESZ6", "7", price)))
             feed("PATSFeeder" & vbTab & "[CME]ESZ6R" & vbTab & "6" & vbTab & price)
             Assert.True(waitUntil(Function() gridHas(modFrmMain.fgOrder_DoneFF, "1", "ESZ6", "4", price) AndAlso Not gridHas(modFrmMain.fgOrder_NotDoneFF, "1", "ESZ6", "7", price)))
-            Assert.True(waitUntil(Function() Application.OpenForms.OfType(Of frmOrderDoneNotification)().Any()))
+            Assert.True(waitUntil(Function() Application.OpenForms.OfType(Of frmOrderDoneNotification)().Any(Function(f) f.lblAccountDetails.Text = "FABC123" AndAlso f.lblClientNameDetails.Text = "CHAN TAI MAN")))
             ui(Sub() Application.OpenForms.OfType(Of frmOrderDoneNotification)().ToList().ForEach(Sub(f) f.Close()))
         Finally
             orderRequireDoneNotification = saved(0) : orderRequireConfirmation = saved(1) : orderRequireCheckDuplicate = saved(2) : orderRequireCheckDeviation = saved(3)

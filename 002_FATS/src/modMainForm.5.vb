@@ -166,6 +166,7 @@ Partial Module modMainForm
                 'get doneList Lines
                 Try
                     getDoneOrderDetail(loginAccount)
+                    If FFEnabled AndAlso isFFTradable Then _FFgetDoneOrderDetail()
                 Catch ex As Exception
                     writeErrorLog("modMainForm", "initializeLogin", ex, _
                      "getDoneOrderDetail()", "", True)
