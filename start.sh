@@ -8,6 +8,7 @@ run=$PWD/stubs/bin/run
 mkdir -p "$run"
 export STUB_PORT=${STUB_PORT:-18081} STUB_UPDATES=${STUB_UPDATES:-$PWD/stubs/bin/updates}
 export SLCSTUB_FEED=${SLCSTUB_FEED:-$run/feed.txt} MONO_IOMAP=all MONO_CONFIG=$PWD/stubs/bin/mono.config
+export FONTCONFIG_FILE=$PWD/stubs/fonts.conf
 host=http://127.0.0.1:$STUB_PORT
 cp -r 003_FATSLauncher/src/bin/Release/net48/. "$run"
 [ ! -d 002_FATS/src/bin/Release/net48 ] || cp -r 002_FATS/src/bin/Release/net48/. "$run"

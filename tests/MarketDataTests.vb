@@ -116,6 +116,28 @@ Public Class MarketDataTests
     End Sub
 
     <Fact>
+    Public Sub SettingsBoxesStepWithTheWheelUnlessReadOnly()
+        FatsSession.Open()
+        Dim saved As Boolean = enabledMouseWheel
+        Dim wheelUp As New MouseEventArgs(MouseButtons.None, 0, 0, 0, 120)
+        Try
+            enabledMouseWheel = True
+            ui(Sub()
+                   modFrmMain.txtSettings_DefaultQuantity.Text = "2"
+                   modFrmMain.chkSettings_MarkUp.Checked = False
+                   modFrmMain.txtSettings_Markup.Text = "0"
+                   invokeHandler(modFrmMain, "txtSettings_MouseWheel", modFrmMain.txtSettings_DefaultQuantity, wheelUp)
+                   invokeHandler(modFrmMain, "txtSettings_MouseWheel", modFrmMain.txtSettings_Markup, wheelUp)
+               End Sub)
+            Assert.Equal("3", uiGet(Function() modFrmMain.txtSettings_DefaultQuantity.Text))
+            Assert.Equal("0", uiGet(Function() modFrmMain.txtSettings_Markup.Text))
+        Finally
+            enabledMouseWheel = saved
+            ui(Sub() modFrmMain.txtSettings_DefaultQuantity.Text = "1")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TwentyPriceDepthFillsFromTheFeed()
         FatsSession.Open()
         ui(Sub()

@@ -31,6 +31,7 @@ Partial Public Class frmMain
             btnSearchContract.Text = langString(240)
             btnDisplayContract.Text = langString(241)
             btnOrder.Text = langString(415)
+            btnOrder_PullAll.Text = langString(934)
             tab20Depth.Text = langString(807)
             lbl20PriceDepth.Text = langString(807)
             gpBox20PriceDepth_Contract.Text = langString(808)
