@@ -22,51 +22,11 @@ Public Class MarketDataTests
         Return False
     End Function
 
-    ' Runs the action on the UI thread while a watcher types text into the first dialog with a
-    ' text box (the InputBox) and presses its OK button.
-    Private Shared Sub typeIntoDialog(ByVal text As String, ByVal action As Action)
-        Dim done As Boolean = False
-        Dim watcher As New Thread(Sub()
-                                      While Not done
-                                          Thread.Sleep(200)
-                                          Try
-                                              modFrmMain.Invoke(Sub()
-                                                                    For Each f As Form In Application.OpenForms
-                                                                        If f Is modFrmMain Then Continue For
-                                                                        Dim boxes As New List(Of Control)
-                                                                        Dim stack As New Stack(Of Control)(f.Controls.Cast(Of Control))
-                                                                        While stack.Count > 0
-                                                                            Dim c As Control = stack.Pop()
-                                                                            boxes.Add(c)
-                                                                            For Each cc As Control In c.Controls : stack.Push(cc) : Next
-                                                                        End While
-                                                                        Dim tb As TextBox = boxes.OfType(Of TextBox).FirstOrDefault()
-                                                                        If tb Is Nothing Then Continue For
-                                                                        tb.Text = text
-                                                                        Dim ok As Button = boxes.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.OK OrElse b.Text = "OK")
-                                                                        If ok IsNot Nothing Then ok.PerformClick() Else f.DialogResult = DialogResult.OK
-                                                                        done = True
-                                                                        Exit For
-                                                                    Next
-                                                                End Sub)
-                                          Catch ex As Exception
-                                          End Try
-                                      End While
-                                  End Sub)
-        watcher.IsBackground = True
-        watcher.Start()
-        Try
-            ui(action)
-        Finally
-            done = True
-        End Try
-    End Sub
-
     <Fact>
     Public Sub UserPageIsSetSavedAndShown()
         FatsSession.Open()
         ui(Sub() modFrmMain.cboMarketData_Pages.SelectedIndex = 1)
-        typeIntoDialog("hsif7, HHIF7", Sub() click("btnMarketData_SetUser_Click"))
+        answer(DialogResult.OK, Sub() click("btnMarketData_SetUser_Click"), "hsif7, HHIF7")
         Assert.Equal({"HSIF7", "HHIF7"}, File.ReadAllLines(Path.Combine(Application.StartupPath, "DEALER1", "definedContracts2.txt")))
         Assert.True(uiGet(Function() modFrmMain.fgMarketData.Rows = 3 AndAlso gridHas(modFrmMain.fgMarketData, "HSIF7") AndAlso gridHas(modFrmMain.fgMarketData, "HHIF7")))
         ui(Sub() click("btnMarketData_ShowDefault_Click"))

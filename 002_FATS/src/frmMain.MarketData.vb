@@ -148,21 +148,13 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub cboMarketData_AvgDelta_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboMarketData_AvgDelta.SelectedIndexChanged
+    ' The P/L-or-delta column and the day-trade box only change what the grid renders.
+    Private Sub cboMarketData_AvgDelta_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboMarketData_AvgDelta.SelectedIndexChanged, chkMarketData_AvgDayTrade.CheckedChanged
         Try
             If isFormInitializing Then Exit Sub
             fgMarketData_AvgRefresh(False)
         Catch ex As Exception
-            writeErrorLog("frmMain", "cboMarketData_AvgDelta_SelectedIndexChanged", ex, "", "", False)
-        End Try
-    End Sub
-
-    Private Sub chkMarketData_AvgDayTrade_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkMarketData_AvgDayTrade.CheckedChanged
-        Try
-            If isFormInitializing Then Exit Sub
-            fgMarketData_AvgRefresh(False)
-        Catch ex As Exception
-            writeErrorLog("frmMain", "chkMarketData_AvgDayTrade_CheckedChanged", ex, "", "", False)
+            writeErrorLog("frmMain", "cboMarketData_AvgDelta_SelectedIndexChanged", ex, CType(sender, Control).Name, "", False)
         End Try
     End Sub
 

@@ -36,7 +36,7 @@ Public Class frmSearchAccount
             initComponentsLanguage()
             For Each acc As AccountInformation In AccountInformation.accountsCollection
                 Dim phone As String = AccountInformation.getTelephoneNumber(acc.accountCode)
-                If phone = "" Then phone = AccountInformation.getMobileNumber(acc.accountCode)
+                If IsNothing(phone) Then phone = AccountInformation.getMobileNumber(acc.accountCode)
                 lvAccount.Items.Add(New ListViewItem(New String() {acc.accountCode, acc.name, phone}))
             Next
         Catch ex As Exception
