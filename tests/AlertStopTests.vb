@@ -71,7 +71,7 @@ Public Class AlertStopTests
                    .txtALSO_SOQuantity.Text = "3"
                End With
            End Sub)
-        run("btnALSO_SOAdd_Click", Nothing)
+        Assert.Equal("", run("btnALSO_SOAdd_Click", Nothing))
         Assert.Contains("ABC123,HSIZ6,1,24321,3", settingsFile("storedOrders.txt"))
         ui(Sub()
                Dim fg As AxVSFlex7N.AxVSFlexGrid = modFrmMain.fgALSO_SO

@@ -17,6 +17,12 @@ Public Module FatsSession
     Public Sub Open()
         If Not IsNothing(modFrmMain) AndAlso Not modFrmMain.IsDisposed AndAlso FrmMain_Load_Finish Then Exit Sub
         Directory.SetCurrentDirectory(Application.StartupPath)
+        If IsNothing(uiThread) Then
+            ' A new test process starts from a clean user state: no settings, OCOs or orders that
+            ' an earlier class or run left in the shared testhost folder.
+            If Directory.Exists("DEALER1") Then Directory.Delete("DEALER1", True)
+            File.Delete("globalSettings.txt")
+        End If
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "language0.txt"), Path.Combine(Application.StartupPath, "language0.txt"), True)
         File.WriteAllText("gifnoc.bew", "SOAP_ADD = " & stubUrl & "ATrader/RM.asmx" & vbLf & "SOAP_ADD_FF = " & stubUrl & "ATrader/RMFF.asmx" & vbLf & "GUIDANCE_ADD = " & stubUrl & "ats/fatsip.asp" & vbLf)
         File.WriteAllText("WDSIP.CFG", "WDSIP = 127.0.0.1" & vbLf)

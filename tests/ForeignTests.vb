@@ -30,20 +30,6 @@ Public Class ForeignTests
         If Not AllowFFMonitor Then run("butRecFFPrice_Click")
     End Sub
 
-    ' A buy of 1 ESZ6 for FABC123 at a price of this run through the order panel, left unfilled.
-    Private Shared Function placeBuy() As String
-        Dim price As String = (4000 + ((DateTime.Now.Ticks \ 10000000) Mod 4000) * 0.25).ToString(Globalization.CultureInfo.InvariantCulture)
-        ui(Sub()
-               modFrmMain.txtEnterOrder_ID.Text = "ESZ6"
-               modFrmMain.cboEnterOrder_AC.Text = "FABC123"
-               modFrmMain.txtEnterOrder_Price.Text = price
-               modFrmMain.txtEnterOrder_Quantity.Text = "1"
-               modFrmMain.AxSSTabOrder_NotDoneFF.Tab = 1
-           End Sub)
-        Assert.Equal("", run("btnEnterOrder_Buy_Click"))
-        Return price
-    End Function
-
     <Fact>
     Public Sub MarketPricesShownFromFeed()
         startFFPrices()
@@ -65,26 +51,10 @@ Public Class ForeignTests
         run("btnFF_ShowDefault_Click")
     End Sub
 
+    ' A buy of 1 ESZ6 for FABC123 at a price of this run through the order panel: listed, filled
+    ' with its notification, then in the account's positions and equity.
     <Fact>
-    Public Sub OrderPlacedListedAndFilled()
-        startFFPrices()
-        Dim saved() As Boolean = {orderRequireDoneNotification, orderRequireConfirmation, orderRequireCheckDuplicate, orderRequireCheckDeviation}
-        Try
-            orderRequireConfirmation = False : orderRequireCheckDuplicate = False : orderRequireCheckDeviation = False
-            orderRequireDoneNotification = True
-            Dim price As String = placeBuy()
-            Assert.True(waitUntil(Function() gridHas(modFrmMain.fgOrder_NotDoneFF, "0", "FABC123", "1", "ESZ6", "7", price)))
-            feed("PATSFeeder" & vbTab & "[CME]ESZ6R" & vbTab & "6" & vbTab & price)
-            Assert.True(waitUntil(Function() gridHas(modFrmMain.fgOrder_DoneFF, "1", "ESZ6", "4", price) AndAlso Not gridHas(modFrmMain.fgOrder_NotDoneFF, "1", "ESZ6", "7", price)))
-            Assert.True(waitUntil(Function() Application.OpenForms.OfType(Of frmOrderDoneNotification)().Any(Function(f) f.lblAccountDetails.Text = "FABC123" AndAlso f.lblClientNameDetails.Text = "CHAN TAI MAN")))
-            ui(Sub() Application.OpenForms.OfType(Of frmOrderDoneNotification)().ToList().ForEach(Sub(f) f.Close()))
-        Finally
-            orderRequireDoneNotification = saved(0) : orderRequireConfirmation = saved(1) : orderRequireCheckDuplicate = saved(2) : orderRequireCheckDeviation = saved(3)
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub PositionsAndEquityShownAfterFill()
+    Public Sub OrderPlacedListedFilledAndShownInPositions()
         startFFPrices()
         ui(Sub() modFrmMain.cboFFP_AvgAC.Text = "FABC123")
         run("btnFFP_AvgDisplay_Click")
@@ -100,10 +70,21 @@ Public Class ForeignTests
         Dim saved() As Boolean = {orderRequireDoneNotification, orderRequireConfirmation, orderRequireCheckDuplicate, orderRequireCheckDeviation}
         Try
             orderRequireConfirmation = False : orderRequireCheckDuplicate = False : orderRequireCheckDeviation = False
-            orderRequireDoneNotification = False
-            Dim price As String = placeBuy()
-            Assert.True(waitUntil(Function() gridHas(modFrmMain.fgOrder_NotDoneFF, "1", "ESZ6", "7", price)))
+            orderRequireDoneNotification = True
+            Dim price As String = (4000 + ((DateTime.Now.Ticks \ 10000000) Mod 4000) * 0.25).ToString(Globalization.CultureInfo.InvariantCulture)
+            ui(Sub()
+                   modFrmMain.txtEnterOrder_ID.Text = "ESZ6"
+                   modFrmMain.cboEnterOrder_AC.Text = "FABC123"
+                   modFrmMain.txtEnterOrder_Price.Text = price
+                   modFrmMain.txtEnterOrder_Quantity.Text = "1"
+                   modFrmMain.AxSSTabOrder_NotDoneFF.Tab = 1
+               End Sub)
+            Assert.Equal("", run("btnEnterOrder_Buy_Click"))
+            Assert.True(waitUntil(Function() gridHas(modFrmMain.fgOrder_NotDoneFF, "0", "FABC123", "1", "ESZ6", "7", price)))
             feed("PATSFeeder" & vbTab & "[CME]ESZ6R" & vbTab & "6" & vbTab & price)
+            Assert.True(waitUntil(Function() gridHas(modFrmMain.fgOrder_DoneFF, "1", "ESZ6", "4", price) AndAlso Not gridHas(modFrmMain.fgOrder_NotDoneFF, "1", "ESZ6", "7", price)))
+            Assert.True(waitUntil(Function() Application.OpenForms.OfType(Of frmOrderDoneNotification)().Any(Function(f) f.lblAccountDetails.Text = "FABC123" AndAlso f.lblClientNameDetails.Text = "CHAN TAI MAN")))
+            ui(Sub() Application.OpenForms.OfType(Of frmOrderDoneNotification)().ToList().ForEach(Sub(f) f.Close()))
             Assert.True(waitUntil(Function() net() = before + 1))
             Assert.True(uiGet(Function() gridHas(modFrmMain.fgFFP_Equity, "0", "USD") AndAlso modFrmMain.fgFFP_Equity.get_TextMatrix(1, 4) <> "0"))
         Finally

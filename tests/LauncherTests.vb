@@ -52,6 +52,7 @@ Public Class LauncherTests
             Assert.False(File.Exists("FATS.exe.update"))
         Finally
             File.Delete(Path.Combine(updateFolder, "FATS.exe"))
+            File.Delete(Path.Combine(work, "FATS.exe"))
         End Try
     End Sub
 

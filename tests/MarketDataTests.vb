@@ -42,11 +42,20 @@ Public Class MarketDataTests
         ui(Sub() modFrmMain.cboMarketData_AvgAC.Text = "ABC123")
         answer(DialogResult.Yes, Sub() click("btnMarketData_AvgDisplay_Click"))
         Assert.Equal("ABC123", AccountInformation.currentAccountString)
+        ' The HSIZ6 row's Bought, whatever other rows the account has.
+        Dim bought As Func(Of Integer) = Function()
+                                             Dim g As AxVSFlex7N.AxVSFlexGrid = modFrmMain.fgMarketData_Avg
+                                             For r As Integer = 1 To g.Rows - 1
+                                                 If g.get_TextMatrix(r, 0) = "HSIZ6" Then Return CInt(g.get_TextMatrix(r, 1))
+                                             Next
+                                             Return 0
+                                         End Function
+        Dim before As Integer = uiGet(bought)
         ' A fill on the shown account reloads its positions.
         Dim no As Long = modConnector_LF.getInstance().InputOrder("ABC123", "HSIZ6", "Z", "6", "HSIZ6", 1, 25100, 1, "AE01", 1, "DEALER1", 1, "pw", 1, Guid.NewGuid().ToString(), "NC")
         Assert.True(no > 0)
         feed("HKFEFeed" & vbTab & "HSIZ6" & vbTab & "23" & vbTab & "25050")
-        Assert.True(waitUntil(Function() gridHas(modFrmMain.fgMarketData_Avg, "HSIZ6") AndAlso CInt(modFrmMain.fgMarketData_Avg.get_TextMatrix(1, 1)) >= 1, 30000))
+        Assert.True(waitUntil(Function() bought() = before + 1, 30000))
         ui(Sub() modFrmMain.cboMarketData_AvgAC.Text = "NOSUCH1")
         Assert.Contains(langString(14), answer(DialogResult.OK, Sub() click("btnMarketData_AvgDisplay_Click")))
     End Sub
@@ -115,26 +124,25 @@ Public Class MarketDataTests
         Assert.Equal(1, uiGet(Function() modFrmMain.fg20PriceDepth.Rows))
     End Sub
 
+    ' Show prices HHIZ6's options from its previous close while it has no last price; the last
+    ' price that arrives later re-prices them.
     <Fact>
-    Public Sub OptionGridTheoreticalPriceAndImpliedVolatilityInvertIt()
+    Public Sub OptionGridIsRepricedAtTheLastPriceAndImpliedVolatilityInvertsIt()
         FatsSession.Open()
         ui(Sub()
-               modFrmMain.cboOpt_Cont.SelectedItem = "HSI"
+               modFrmMain.cboOpt_Cont.SelectedItem = "HHI"
                modFrmMain.cboOpt_MonthYear.SelectedIndex = 0
                click("btnOpt_Show_Click")
            End Sub)
-        feed("HKFEFeed" & vbTab & "HSIZ6" & vbTab & "11" & vbTab & "25000")
-        Assert.True(waitUntil(Function() ContractInformation.getActiveContract("HSIZ6") IsNot Nothing AndAlso ContractInformation.getActiveContract("HSIZ6").contractLast = 25000))
-        ui(Sub() click("btnOpt_Show_Click"))
-        Dim strike As String = uiGet(Function() modFrmMain.fgOpt_PriceGrid.get_TextMatrix(12, 6))
-        Dim theo As Double = CDbl(uiGet(Function() modFrmMain.fgOpt_PriceGrid.get_TextMatrix(12, 0)))
+        Assert.Equal("9000", uiGet(Function() modFrmMain.fgOpt_PriceGrid.get_TextMatrix(12, 6)))
         Dim expiry As Date = ContractInformation.findExpiredDate(uiGet(Function() modFrmMain.fgOpt_PriceGrid.get_TextMatrix(12, 13)))
-        Assert.Equal("25000", strike)
         tDate = expiry
         OPInitialize(Today)
-        SP = 25000 : XP = 25000
-        Assert.Equal(Math.Round(OPriceBS("C", 0.2), 1), theo)
-        Assert.InRange(impliedVolatility(25000, 25000, "C", expiry, OPriceBS("C", 0.2)), 0.199, 0.201)
+        SP = 9044 : XP = 9000
+        Dim theo As Double = OPriceBS("C", 0.2)
+        feed("HKFEFeed" & vbTab & "HHIZ6" & vbTab & "11" & vbTab & "9044")
+        Assert.True(waitUntil(Function() modFrmMain.fgOpt_PriceGrid.get_TextMatrix(12, 0) = Format(theo, "0.0"), 30000))
+        Assert.InRange(impliedVolatility(9044, 9000, "C", expiry, theo), 0.199, 0.201)
         ui(Sub() click("btnOpt_Clear_Click"))
         Assert.Equal(2, uiGet(Function() modFrmMain.fgOpt_PriceGrid.Rows))
     End Sub

@@ -109,8 +109,14 @@ Public Class OrderTests
     End Sub
 
     <Fact>
-    Public Sub PopUpOrderEntrySendsAnOrder()
+    Public Sub PopUpOrderEntryRefusesWhatTheOrderPanelRefusesAndSendsAGoodOrder()
         enterOrder("MHIF7", "20003", "1")
+        ' A quantity above the maximum and a price of 0, as the pop-up and fast trade buttons pass them.
+        For Each refused As String() In {New String() {"20003", CStr(defaultQuantityMaximum + 1), langString(11) & CStr(defaultQuantityMaximum)}, New String() {"0", "1", langString(9)}}
+            Dim sent As Boolean = True
+            Assert.Contains(refused(2), answer(DialogResult.OK, Sub() sent = frmPopUp_InputOrder.sendFromFields("ABC123", "MHIF7", 1, refused(0), refused(1))))
+            Assert.False(sent)
+        Next
         run(modFrmMain, "btnPopUp_EnterOrder_Click")
         Dim popUp As Form = uiGet(Function() Application.OpenForms.OfType(Of frmPopUp_InputOrder)().Last())
         ui(Sub()
@@ -119,7 +125,7 @@ Public Class OrderTests
                popUp.Controls.Find("txtEnterOrder_Price", True)(0).Text = "20003"
                popUp.Controls.Find("txtEnterOrder_Quantity", True)(0).Text = "1"
            End Sub)
-        run(popUp, "btnBuy_Click")
+        Assert.Equal("", run(popUp, "btnBuy_Click"))
         Assert.True(waitUntil(Function() findOrder(Order.OUTSTANDING, "MHIF7", 20003) IsNot Nothing))
         ui(Sub() popUp.Close())
     End Sub

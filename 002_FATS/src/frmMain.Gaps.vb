@@ -253,6 +253,11 @@ Partial Public Class frmMain
         If Not IsNothing(u) Then
             With u
                 setRow(fgOpt_Price, 1, .contractName, .contractOpen, .contractHigh, .contractLow, aoText(.contractB_P_1), aoText(.contractA_P_1), .contractLast, .contractLast - .contractPrevClose, "", .contractVolume, .contractPrevClose)
+                ' A last price that arrived after Show re-prices the grid's theoretical prices.
+                If fgOpt_PriceGridIsInit AndAlso .contractLast > 0 AndAlso .contractLast <> fgOpt_PriceGridUnderlyingPrice Then
+                    fgOpt_PriceGridUnderlyingPrice = .contractLast
+                    optTheoRefresh()
+                End If
             End With
         End If
         With fgOpt_PriceGrid

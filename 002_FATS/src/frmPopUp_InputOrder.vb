@@ -57,7 +57,8 @@ Public Class frmPopUp_InputOrder
     End Sub
 
     ''' <summary>
-    ''' Builds a limit order as the main form's Buy and Sell do (trade type 1 or 3 local, 10
+    ''' Checks the fields as the main form's checkEnterOrder does for a limit order, then builds
+    ''' a limit order as the main form's Buy and Sell do (trade type 1 or 3 local, 10
     ''' foreign with the account's FF name) and sends it with frmMain.sendOrder.
     ''' </summary>
     Friend Shared Function sendFromFields(ByVal account As String, ByVal contract As String, ByVal buy As Integer, ByVal price As String, ByVal quantity As String) As Boolean
@@ -66,8 +67,12 @@ Public Class frmPopUp_InputOrder
             MessageBox.Show(langString(7), title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         ElseIf Not IsNumeric(price) Then
             MessageBox.Show(langString(8), title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        ElseIf CDbl(price) <= 0 AndAlso InStr(contract, "/") = 0 Then
+            MessageBox.Show(langString(9), title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         ElseIf Not IsNumeric(quantity) OrElse CLng(quantity) <= 0 Then
             MessageBox.Show(langString(12), title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        ElseIf CLng(quantity) > CLng(defaultQuantityMaximum) Then
+            MessageBox.Show(langString(11) & CStr(defaultQuantityMaximum), title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Else
             Dim sndOrder As New Order
             With sndOrder
