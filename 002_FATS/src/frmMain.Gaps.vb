@@ -11,6 +11,10 @@ Partial Public Class frmMain
     Private Delegate Sub processOrderMessageDelegate(ByVal rawString As String, ByVal futuresType As String)
     Public Delegate Sub chartRedrawDelegate(ByVal contract As String)
 
+    ' The order messages handed on so far: each is handled on a pool thread once the one before it
+    ' has been, so an order's messages (pending, then outstanding) are handled in the order they came.
+    Private orderMessages As Threading.Tasks.Task = Threading.Tasks.Task.FromResult(0)
+
     ' Ticks of timerRefresh since the form finished loading; each job runs every n-th tick.
     Private timerTickCount As Long
 
@@ -62,7 +66,8 @@ Partial Public Class frmMain
             If conID = connIDFUTADV OrElse conID = connIDFFADV Then
                 If Fid = 1 Then
                     Dim d As New processOrderMessageDelegate(AddressOf processOrderMessage)
-                    d.BeginInvoke(Value, If(conID = connIDFUTADV, "L", "F"), AddressOf processOrderMessageCallBack, d)
+                    Dim futuresType As String = If(conID = connIDFUTADV, "L", "F")
+                    orderMessages = orderMessages.ContinueWith(Sub() d.BeginInvoke(Value, futuresType, AddressOf processOrderMessageCallBack, d).AsyncWaitHandle.WaitOne())
                 End If
                 Return
             End If
