@@ -123,6 +123,14 @@ Public Module FatsSession
         Next
     End Sub
 
+    ' The number in column col of the grid's first row that holds key in column keyCol; 0 when none does.
+    Public Function rowNumber(ByVal grid As AxVSFlex7N.AxVSFlexGrid, ByVal keyCol As Integer, ByVal key As String, ByVal col As Integer) As Integer
+        For r As Integer = 1 To grid.Rows - 1
+            If grid.get_TextMatrix(r, keyCol) = key Then Return CInt(grid.get_TextMatrix(r, col))
+        Next
+        Return 0
+    End Function
+
     ' Calls a handler of target (Private ones too) with sender and e (EventArgs.Empty by default).
     Public Sub invokeHandler(ByVal target As Object, ByVal handler As String, Optional ByVal sender As Object = Nothing, Optional ByVal e As EventArgs = Nothing)
         target.GetType().GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Invoke(target, {sender, If(e, EventArgs.Empty)})

@@ -59,13 +59,7 @@ Public Class ForeignTests
         ui(Sub() modFrmMain.cboFFP_AvgAC.Text = "FABC123")
         run("btnFFP_AvgDisplay_Click")
         Assert.True(uiGet(Function() gridHas(modFrmMain.fgFFP_Equity, "0", "USD")))
-        Dim net As Func(Of Integer) = Function()
-                                          Dim g As AxVSFlex7N.AxVSFlexGrid = modFrmMain.fgFFP_Position
-                                          For r As Integer = 1 To g.Rows - 1
-                                              If g.get_TextMatrix(r, 1) = "ESZ6" Then Return CInt(g.get_TextMatrix(r, 5))
-                                          Next
-                                          Return 0
-                                      End Function
+        Dim net As Func(Of Integer) = Function() rowNumber(modFrmMain.fgFFP_Position, 1, "ESZ6", 5)
         Dim before As Integer = uiGet(net)
         Dim saved() As Boolean = {orderRequireDoneNotification, orderRequireConfirmation, orderRequireCheckDuplicate, orderRequireCheckDeviation}
         Try

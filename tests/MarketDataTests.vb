@@ -43,13 +43,7 @@ Public Class MarketDataTests
         answer(DialogResult.Yes, Sub() click("btnMarketData_AvgDisplay_Click"))
         Assert.Equal("ABC123", AccountInformation.currentAccountString)
         ' The HSIZ6 row's Bought, whatever other rows the account has.
-        Dim bought As Func(Of Integer) = Function()
-                                             Dim g As AxVSFlex7N.AxVSFlexGrid = modFrmMain.fgMarketData_Avg
-                                             For r As Integer = 1 To g.Rows - 1
-                                                 If g.get_TextMatrix(r, 0) = "HSIZ6" Then Return CInt(g.get_TextMatrix(r, 1))
-                                             Next
-                                             Return 0
-                                         End Function
+        Dim bought As Func(Of Integer) = Function() rowNumber(modFrmMain.fgMarketData_Avg, 0, "HSIZ6", 1)
         Dim before As Integer = uiGet(bought)
         ' A fill on the shown account reloads its positions.
         Dim no As Long = modConnector_LF.getInstance().InputOrder("ABC123", "HSIZ6", "Z", "6", "HSIZ6", 1, 25100, 1, "AE01", 1, "DEALER1", 1, "pw", 1, Guid.NewGuid().ToString(), "NC")
