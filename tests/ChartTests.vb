@@ -1,7 +1,8 @@
 Imports System.Reflection
 Imports FATS
 
-' The chart tab: the indicators chartRedraw computes, and its settings kept in chart.txt.
+' The chart tab: the indicators chartRedraw computes, its settings kept in chart.txt, and the
+' advanced chart's browser window.
 <Collection("FATS")>
 Public Class ChartTests
 
@@ -61,5 +62,23 @@ Public Class ChartTests
         Assert.Equal(9, chartRSIPeriod)
         Assert.Equal(New Integer() {3, 8, 30}, chartMAPeriod)
         File.Delete(Path.Combine(Application.StartupPath, "DEALER1", "chart.txt"))
+    End Sub
+
+    <Fact>
+    Public Sub AdvancedChartOpensOneBrowserWindowWithTheLoginAndKey()
+        FatsSession.Open()
+        ui(Sub() modFrmMain.tabMain.SelectedTab = modFrmMain.tabChart)
+        Assert.True(uiGet(Function() modFrmMain.ButAdvFutChart.Visible AndAlso modFrmMain.Label_Panel.Visible))
+        Assert.StartsWith(stubUrl, AdvChartWeb(1))
+
+        ui(Sub() invoke("ButAdvFutChart_Click"))
+        Dim windows As New SHDocVw.ShellWindows
+        Assert.Equal(1, windows.Count)
+        Dim key As String = modConnector_LF.getInstance().GetEncryptStr("DEALER1")
+        For Each ie As SHDocVw.InternetExplorer In windows
+            Assert.Equal(AdvChartWeb(1) & "?id=DEALER1&key=" & key & "&src=Charting", ie.Document.url)
+        Next
+        ui(Sub() invoke("ButAdvFutChart_Click"))
+        Assert.Equal(1, windows.Count)
     End Sub
 End Class

@@ -60,8 +60,12 @@ public class RMService : WebService {
     return J(f) + D + Broker.At(Broker.User(loginAccount), 4);
   }
   [WebMethod] public string CheckSupervisor(string loginAccount) { return TF(Broker.Flag(loginAccount, "SUPERVISOR")); }
-  // There is no advanced-chart server here, so the buttons stay hidden (2 fields, empty URL list).
-  [WebMethod] public string AllowLFAdvChart(string loginAccount) { return "F" + D + "0*"; }
+  // The advanced-chart buttons (flag ADVCHART), then "*"-separated entries whose second is the chart's
+  // address on this host.
+  [WebMethod] public string AllowLFAdvChart(string loginAccount) {
+    Uri url = HttpContext.Current.Request.Url;
+    return TF(Broker.Flag(loginAccount, "ADVCHART")) + D + "0*http://" + url.Host + ":" + url.Port + "/AdvChart/";
+  }
   [WebMethod] public string AllowServerStop(string loginAccount) { return TF(Broker.Flag(loginAccount, "STOP")); }
   [WebMethod] public string CalculatedIndexPermission(string loginAccount) { return TF(Broker.Flag(loginAccount, "INDEX")); }
   [WebMethod] public int GetMaxDContract(string loginAccount) { int n; int.TryParse(Broker.At(Broker.User(loginAccount), 5), out n); return n; }
