@@ -26,7 +26,7 @@ Public Class ChartTests
         Assert.Equal(100 - 100 / 11, rsi(4), 9)
 
         ' On a straight line each EMA lags by (period - 1) / 2, so MACD = 12.5 - 5.5 = 7 from the
-        ' 26th close on, the signal 7 from the 34th, the histogram 0.
+        ' 26th close on, the signal 7 from the 34th.
         Dim line(39) As Double
         For i As Integer = 0 To 39 : line(i) = 100 + i : Next
         Dim macd()() As Double = frmMain.chartMACD(line)
@@ -34,7 +34,6 @@ Public Class ChartTests
         Assert.Equal(7.0, macd(0)(25), 9)
         Assert.True(Double.IsNaN(macd(1)(32)))
         Assert.Equal(7.0, macd(1)(39), 9)
-        Assert.Equal(0.0, macd(2)(39), 9)
     End Sub
 
     <Fact>

@@ -1,12 +1,12 @@
 Imports System.Reflection
 Imports FATS
 
-' The core rules of issue 7: order messages, their list transitions, quote fields, the saved
+' The core rules: order messages, their list transitions, quote fields, the saved
 ' stop-limit and stored orders, the language table and the feed dispatcher.
 <Collection("FATS")>
 Public Class CoreTests
 
-    ' An LF order message (services.md §3.2) for ABC123, entered by another dealer (no pop-ups).
+    ' An LF order message for ABC123, entered by another dealer (no pop-ups).
     Private Shared Function lf(ByVal no As Long, ByVal ref As Long, ByVal qty As Integer, ByVal part As Integer, ByVal status As String) As String
         Return String.Join("|", New String() {CStr(no), "abc123", "HSIZ6", "12/15/2026  09:15:02 AM", "1", "25000", CStr(qty), CStr(part), "", _
             Left(status, 2), "AE01", CStr(ref), "0", Right(status, 2), "DEALER2", "", "2", ""})

@@ -6,7 +6,6 @@ using System.Collections.Generic;
 using System.ComponentModel;
 using System.Drawing;
 using System.Globalization;
-using System.Linq;
 using System.Windows.Forms;
 using VSFlex7N;
 
@@ -56,11 +55,6 @@ namespace AxVSFlex7N {
             readonly AxVSFlexGrid g;
             internal CellAccessor(AxVSFlexGrid g) { this.g = g; }
             public object this[CellPropertySettings setting, int row1, int col1, int row2, int col2] {
-                get {
-                    GridCell c = g.rows[row1].Cells[col1] ?? new GridCell();
-                    if (setting == CellPropertySettings.flexcpFontBold) return c.Bold;
-                    return ColorTranslator.ToOle(setting == CellPropertySettings.flexcpBackColor ? c.Back ?? g.BackColor : c.Fore ?? g.ForeColor);
-                }
                 set { g.let_Cell(setting, row1, col1, row2, col2, value); }
             }
         }
@@ -125,30 +119,6 @@ namespace AxVSFlex7N {
         public void set_MergeRow(int row, bool merge) { if (merge) mergeRows.Add(row); else mergeRows.Remove(row); Repaint(); }
         public MergeSettings MergeCells { get { return merge; } set { merge = value; Repaint(); } }
 
-        // Sorts the data rows (stable) by column Col; flexSortUseColSort takes that column's set_ColSort setting.
-        public SortSettings Sort {
-            set {
-                int c = col;
-                SortSettings s = value == SortSettings.flexSortUseColSort ? cols[c].Sort : value;
-                if (s < SortSettings.flexSortGenericAscending || s > SortSettings.flexSortStringDescending) return;
-                bool asText = cols[c].Type == DataTypeSettings.flexDTString || cols[c].Type == DataTypeSettings.flexDTStringC;
-                Comparison<string> cmp;
-                if (s <= SortSettings.flexSortGenericDescending)
-                    cmp = (a, b) => { double x, y; return !asText && Num(a, out x) & Num(b, out y) ? x.CompareTo(y) : string.Compare(a, b, StringComparison.CurrentCulture); };
-                else if (s <= SortSettings.flexSortNumericDescending)
-                    cmp = (a, b) => { double x, y; Num(a, out x); Num(b, out y); return x.CompareTo(y); };
-                else if (s <= SortSettings.flexSortStringNoCaseDescending) cmp = (a, b) => string.Compare(a, b, StringComparison.CurrentCultureIgnoreCase);
-                else cmp = (a, b) => string.Compare(a, b, StringComparison.CurrentCulture);
-                lock (rows) {
-                    int f = Math.Min(fixedRows, rows.Count);
-                    Func<GridRow, string> key = r => r.Cells[c] == null ? "" : r.Cells[c].Text;
-                    IComparer<string> comparer = Comparer<string>.Create(cmp);
-                    List<GridRow> data = ((int)s % 2 == 0 ? rows.Skip(f).OrderByDescending(key, comparer) : rows.Skip(f).OrderBy(key, comparer)).ToList();
-                    rows.RemoveRange(f, data.Count); rows.AddRange(data);
-                }
-                Repaint();
-            }
-        }
         static bool Num(string t, out double d) { bool ok = double.TryParse(t, NumberStyles.Any, CultureInfo.CurrentCulture, out d); if (!ok) d = 0; return ok; }
 
         GridCell At(int r, int c) { GridCell[] cells = rows[r].Cells; return cells[c] ?? (cells[c] = new GridCell()); }

@@ -3,12 +3,8 @@
 namespace VSFlex7N {
     public enum RedrawSettings { flexRDNone = 0, flexRDDirect = 1 }
     public enum CellPropertySettings { flexcpBackColor = 6, flexcpForeColor = 7, flexcpFontBold = 13 }
-    public enum DataTypeSettings { flexDTEmpty = 0, flexDTString = 8, flexDTStringC = 30 }
-    public enum SortSettings {
-        flexSortNone = 0, flexSortGenericAscending = 1, flexSortGenericDescending = 2, flexSortNumericAscending = 3,
-        flexSortNumericDescending = 4, flexSortStringNoCaseAscending = 5, flexSortStringNoCaseDescending = 6,
-        flexSortStringAscending = 7, flexSortStringDescending = 8, flexSortUseColSort = 10
-    }
+    public enum DataTypeSettings { flexDTEmpty = 0, flexDTStringC = 30 }
+    public enum SortSettings { flexSortNone = 0, flexSortNumericDescending = 4 }
     public enum MergeSettings { flexMergeNever = 0, flexMergeFree = 1, flexMergeFixedOnly = 5 }
     public enum AllowUserResizeSettings { flexResizeNone = 0, flexResizeColumns = 1 }
 }

@@ -46,7 +46,7 @@ Public Class frm10DepthPopUp
         Dim p10D As PopUp10Depth = New PopUp10Depth
         p10D.AddNew(Me, Depth10_Key)
         MyPopUp_Key = Depth10_Key
-        ' Grid layouts (the lost OcxState): title rows fixed, price and depth rows not.
+        ' Grid layouts: title rows fixed, price and depth rows not.
         fgPriceTitle.Cols = 7 : fgPriceTitle.Rows = 1
         fgPrice.Cols = 7 : fgPrice.Rows = 1 : fgPrice.FixedRows = 0
         fgBidAndAskTitle.Cols = 10 : fgBidAndAskTitle.Rows = 1

@@ -93,7 +93,7 @@ Public Class frm20Price
     End Sub
 
     Private Sub frm20Price_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.fg20PriceDepth.Cols = 6 : Me.fg20PriceDepth.Rows = 1 ' grid layout (the lost OcxState): header row only
+        Me.fg20PriceDepth.Cols = 6 : Me.fg20PriceDepth.Rows = 1 ' grid layout: header row only
         initComponentsLanguage()
         If modMainForm.is20PriceDepthEnabled Then
             Me.cbo20PriceDepth_Contract.Items.Clear()

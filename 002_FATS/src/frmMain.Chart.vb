@@ -110,18 +110,14 @@ Partial Public Class frmMain
         Return r
     End Function
 
-    ' MACD 12/26/9: {EMA12 - EMA26, its EMA9 (signal), MACD - signal}.
+    ' MACD 12/26/9: {EMA12 - EMA26, its EMA9 (signal)}.
     Public Shared Function chartMACD(ByVal closes() As Double) As Double()()
         Dim fast() As Double = chartEMA(closes, 12), slow() As Double = chartEMA(closes, 26)
-        Dim macd(closes.Length - 1) As Double, hist(closes.Length - 1) As Double
+        Dim macd(closes.Length - 1) As Double
         For i As Integer = 0 To closes.Length - 1
             macd(i) = fast(i) - slow(i)
         Next
-        Dim signal() As Double = chartEMA(macd, 9)
-        For i As Integer = 0 To closes.Length - 1
-            hist(i) = macd(i) - signal(i)
-        Next
-        Return New Double()() {macd, signal, hist}
+        Return New Double()() {macd, chartEMA(macd, 9)}
     End Function
 
     ' A feed's last price goes into the contract's forming minute candle; the candle is flushed

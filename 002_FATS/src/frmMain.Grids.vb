@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 Imports VSFlex7N
 
-' The grid-filling routines of frmMain and the grid / tab-strip layouts that the lost OcxState held.
+' The grid-filling routines of frmMain, and the layouts (columns, fixed rows, headers, tab captions) of its grids and tab strips.
 ' Routines reached from the feed or the order-message thread re-enter themselves on the UI thread.
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' frmMain's order-entry panel, quote display, status strip and order lists (issue 9).
+' frmMain's order-entry panel, quote display, status strip and order lists.
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 

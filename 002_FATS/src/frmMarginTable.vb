@@ -31,7 +31,7 @@ Public Class frmMarginTable
 
     Private Sub frmMarginTable_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            fgMagin_Table.Cols = 4 ' grid layout (the lost OcxState): contract, prev close, delta, margin
+            fgMagin_Table.Cols = 4 ' grid layout: contract, prev close, delta, margin
             initComponentsLanguage()
 
             With cboMonth

@@ -71,12 +71,12 @@ public static class Broker {
   static string LT(DateTime t) { return t == default(DateTime) ? "" : t.ToString("MM/dd/yyyy  hh:mm:ss tt", IC); }
   static string FT(DateTime t) { return t == default(DateTime) ? "" : t.ToString("MMM d yyyy  h:mmtt", IC); }
 
-  // LF order message (services.md 3.2), with sep "|" for the feed and "~:~" for RecoverOrders.
+  // LF order message, with sep "|" for the feed and "~:~" for RecoverOrders.
   public static string LFMsg(Ord o, string sep) {
     return string.Join(sep, new object[] { o.No, o.Acct, o.Contract, LT(o.Time), o.Buy, N(o.Price), o.Qty, o.Done, LT(o.ExecTime),
       o.St1, o.AE, o.Ref, N(o.ExecPrice), o.St2, o.InputBy, o.WdBy, o.OrderType, "" });
   }
-  // FF order message (services.md 3.3) for the feed, or FFAllOrder's record when all = true.
+  // FF order message for the feed, or FFAllOrder's record when all = true.
   public static string FFMsg(Ord o, bool all) {
     var c = FFContract(o.Contract);
     string month = (FFMonthCode(o.Contract) + 1).ToString(), name = At(c, 10), root = FFRoot(o.Contract);
@@ -102,7 +102,7 @@ public static class Broker {
     using (var fs = new FileStream(feed, FileMode.Append, FileAccess.Write, FileShare.ReadWrite)) fs.Write(b, 0, b.Length);
   }
   // Pushes an order message to every request key that sees its account: the account code, and
-  // the AE code when some user's request list is by AE (services.md 2.1 RequestList).
+  // the AE code when some user's request list is by AE (RequestList).
   public static void Push(Ord o) {
     string svc = o.FF ? "FFADVNET" : "FUTADVNET", msg = o.FF ? FFMsg(o, false) : LFMsg(o, "|");
     Feed(svc, o.Acct, msg);

@@ -1,5 +1,5 @@
 // Stand-in for the broker's foreign-futures web service (/ATrader/RMFF.asmx): the methods FATS
-// calls on RM_FF.RMService (services.md 2.2); its WSDL names the service RMService, as the proxy is.
+// calls on RM_FF.RMService; its WSDL names the service RMService, as the proxy is.
 // State lives in Broker (Broker.cs); FF order messages go to FFADVNET, FF quotes come from
 // PATSFeeder/SIMEXFeeder lines ([MARKET]CODER).
 using System; using System.Linq; using System.Web.Services;

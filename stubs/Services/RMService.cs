@@ -1,5 +1,5 @@
 // Stand-in for the broker's local-futures web service (/ATrader/RM.asmx): class RMService,
-// namespace http://tempuri.org/, the methods FATS and its launcher call (services.md 2.1, 2.3).
+// namespace http://tempuri.org/, the methods FATS and its launcher call.
 // State lives in Broker (Broker.cs): the data file, the order book and the feed file.
 using System; using System.Diagnostics; using System.IO; using System.Linq; using System.Security.Cryptography; using System.Text; using System.Web; using System.Web.Services;
 
@@ -159,7 +159,7 @@ public class RMService : WebService {
     }
   }
 
-  // ---- orders (services.md 3) ----
+  // ---- orders ----
   static bool MayTrade(string login, string password, string account) {
     var u = Broker.User(login);
     var a = Broker.Account("ACCOUNT", login, account);
