@@ -11,13 +11,13 @@ Public Class LauncherTests
     Private Shared ReadOnly stubUrl As String = If(Environment.GetEnvironmentVariable("STUB_URL"), "http://127.0.0.1:18081/")
     Private Shared ReadOnly updateFolder As String = Environment.GetEnvironmentVariable("STUB_UPDATES")
 
-    ' Writes an empty assembly carrying the given file version, as FATS.exe.
-    Private Shared Sub writeExe(ByVal folder As String, ByVal version As String)
-        Dim name As New AssemblyName("FATS") With {.Version = New Version(version)}
+    ' Writes an empty assembly carrying the given file version, as program & ".exe".
+    Friend Shared Sub writeExe(ByVal folder As String, ByVal version As String, Optional ByVal program As String = "FATS")
+        Dim name As New AssemblyName(program) With {.Version = New Version(version)}
         Dim ab As AssemblyBuilder = AppDomain.CurrentDomain.DefineDynamicAssembly(name, AssemblyBuilderAccess.Save, folder)
-        ab.DefineDynamicModule("FATS", "FATS.exe")
+        ab.DefineDynamicModule(program, program & ".exe")
         ab.DefineVersionInfoResource()
-        ab.Save("FATS.exe")
+        ab.Save(program & ".exe")
     End Sub
 
     Private Shared Function run(ByVal form As Object, ByVal method As String) As Object

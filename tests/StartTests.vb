@@ -1,6 +1,6 @@
 Imports FATS
 
-' FATS's start, login and close, through Sub Main's own routines against the stand-ins.
+' FATS's start, login, launcher update and close, through Sub Main's own routines against the stand-ins.
 <Collection("FATS")>
 Public Class StartTests
 
@@ -25,6 +25,32 @@ Public Class StartTests
         Assert.NotNull(checkLogin("DEALER2", "wrong"))
         Assert.NotNull(checkLogin("OLDUSER", "pw"))
         Assert.Equal("DEALER1", loginAccount)
+    End Sub
+
+    <Fact>
+    Public Sub LoginReplacesTheLauncherWithANewerVersionOnly()
+        FatsSession.Open()
+        Dim updateFolder As String = Environment.GetEnvironmentVariable("STUB_UPDATES")
+        Dim launcher As String = Path.Combine(Application.StartupPath, FATS_Launcher)
+        LauncherTests.writeExe(Application.StartupPath, "1.0.0.1", "FATS_Launcher")
+        LauncherTests.writeExe(updateFolder, "1.0.0.9", "FATS_Launcher")
+        Try
+            launcherUpdated = False
+            Assert.Null(checkLogin("DEALER1", "pw"))
+            Assert.True(waitUntil(Function() launcherUpdated))
+            Assert.Equal("1.0.0.9", Diagnostics.FileVersionInfo.GetVersionInfo(launcher).FileVersion)
+
+            launcherUpdated = False
+            Dim stamp As DateTime = File.GetLastWriteTimeUtc(launcher)
+            Assert.Null(checkLogin("DEALER1", "pw"))
+            Threading.Thread.Sleep(3000)
+            Assert.False(launcherUpdated)
+            Assert.Equal(stamp, File.GetLastWriteTimeUtc(launcher))
+            Assert.False(File.Exists(launcher & ".update"))
+        Finally
+            File.Delete(Path.Combine(updateFolder, FATS_Launcher))
+            File.Delete(launcher)
+        End Try
     End Sub
 
     <Fact>

@@ -62,7 +62,7 @@ Module modMain
     ''' <summary>
     ''' Logs in on the LF service (and on FF when FF is enabled, with the same login and password).
     ''' Returns Nothing on success, otherwise the reason to show. A login the guidance page lists
-    ''' as disabled is refused in mode I.
+    ''' as disabled is refused in mode I. A successful login starts the launcher's update.
     ''' </summary>
     Public Function checkLogin(ByVal login As String, ByVal pwd As String) As String
         Try
@@ -81,6 +81,10 @@ Module modMain
             loginAccountFF = login
             passwordFF = pwd
             isLoginSuccess = True
+            ' A newer launcher offered by the server replaces the one beside FATS, off the UI thread.
+            Dim launcherUpdate As New Threading.Thread(AddressOf updateLauncher)
+            launcherUpdate.IsBackground = True
+            launcherUpdate.Start()
             Return Nothing
         Catch ex As Exception
             writeErrorLog("modMain", "checkLogin", ex, "", "", False)
