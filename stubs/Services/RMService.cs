@@ -8,6 +8,8 @@ public class RMService : WebService {
   const string D = "~:~";
   static string J(System.Collections.Generic.IEnumerable<string> l) { return string.Join(D, l); }
   static string TF(bool b) { return Broker.TF(b); }
+  // This host's address as the request reached it, e.g. http://127.0.0.1:18081.
+  internal static string Here() { Uri url = HttpContext.Current.Request.Url; return "http://" + url.Host + ":" + url.Port; }
 
   // The launcher's update check: the four-part file version of FATS.exe in the update folder,
   // then each file's URL on this host and its size; 0.0.0.0 and no files when there is no FATS.exe.
@@ -18,9 +20,8 @@ public class RMService : WebService {
     if (exe == null || !File.Exists(exe)) return "0.0.0.0";
     var v = FileVersionInfo.GetVersionInfo(exe);
     var sb = new StringBuilder(v.FileMajorPart + "." + v.FileMinorPart + "." + v.FileBuildPart + "." + v.FilePrivatePart);
-    Uri url = HttpContext.Current.Request.Url;
     foreach (string f in Directory.GetFiles(dir)) {
-      sb.Append(D).Append("http://" + url.Host + ":" + url.Port + "/updates/" + Uri.EscapeDataString(Path.GetFileName(f)));
+      sb.Append(D).Append(Here() + "/updates/" + Uri.EscapeDataString(Path.GetFileName(f)));
       sb.Append(D).Append(new FileInfo(f).Length);
     }
     return sb.ToString();
@@ -32,9 +33,9 @@ public class RMService : WebService {
     string dir = Environment.GetEnvironmentVariable("STUB_UPDATES");
     string exe = dir == null ? null : Path.Combine(dir, "FATS_Launcher.exe");
     if (exe == null || !File.Exists(exe)) return "";
-    var v = FileVersionInfo.GetVersionInfo(exe); Uri url = HttpContext.Current.Request.Url;
+    var v = FileVersionInfo.GetVersionInfo(exe);
     return v.FileMajorPart + "." + v.FileMinorPart + "." + v.FileBuildPart + "." + v.FilePrivatePart + D
-      + "http://" + url.Host + ":" + url.Port + "/updates/FATS_Launcher.exe" + D + new FileInfo(exe).Length;
+      + Here() + "/updates/FATS_Launcher.exe" + D + new FileInfo(exe).Length;
   }
 
   // ---- session and permissions ----
@@ -62,10 +63,7 @@ public class RMService : WebService {
   [WebMethod] public string CheckSupervisor(string loginAccount) { return TF(Broker.Flag(loginAccount, "SUPERVISOR")); }
   // The advanced-chart buttons (flag ADVCHART), then "*"-separated entries whose second is the chart's
   // address on this host.
-  [WebMethod] public string AllowLFAdvChart(string loginAccount) {
-    Uri url = HttpContext.Current.Request.Url;
-    return TF(Broker.Flag(loginAccount, "ADVCHART")) + D + "0*http://" + url.Host + ":" + url.Port + "/AdvChart/";
-  }
+  [WebMethod] public string AllowLFAdvChart(string loginAccount) { return TF(Broker.Flag(loginAccount, "ADVCHART")) + D + "0*" + Here() + "/AdvChart/"; }
   [WebMethod] public string AllowServerStop(string loginAccount) { return TF(Broker.Flag(loginAccount, "STOP")); }
   [WebMethod] public string CalculatedIndexPermission(string loginAccount) { return TF(Broker.Flag(loginAccount, "INDEX")); }
   [WebMethod] public int GetMaxDContract(string loginAccount) { int n; int.TryParse(Broker.At(Broker.User(loginAccount), 5), out n); return n; }
@@ -240,8 +238,7 @@ public class RMService : WebService {
 public class GuidanceHandler : IHttpHandler {
   public bool IsReusable { get { return true; } }
   public void ProcessRequest(HttpContext context) {
-    Uri url = context.Request.Url;
-    string host = "http://" + url.Host + ":" + url.Port;
+    string host = RMService.Here();
     string disabled = string.Join("~:~", Broker.Rows("USER").Where(u => (" " + Broker.At(u, 6) + " ").Contains(" DISABLED ")).Select(u => u[1]));
     context.Response.ContentType = "text/plain";
     context.Response.Write(host + "/ATrader/RM.asmx\r\nI\r\n" + disabled + "\r\n" + host + "/ATrader/RMFF.asmx\r\n");
