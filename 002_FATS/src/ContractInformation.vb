@@ -263,9 +263,9 @@ Partial Public Class ContractInformation
             If existsMCH Then futuresType.Add("MCH")
 
             If existsHSI_FF Then searchableType.Add(CAL_HSI)
-            If existsMHI Then searchableType.Add("MHI")
+            If existsMHI_FF Then searchableType.Add("MHI")
             If existsHHI_FF Then searchableType.Add(CAL_HHI)
-            If existsMCH Then searchableType.Add("MCH")
+            If existsMCH_FF Then searchableType.Add("MCH")
 
             ' Runs only after the loop because it reorders futuresMonth in place.
             sortFuturesCode()
@@ -341,7 +341,7 @@ Partial Public Class ContractInformation
                     .year = CLng(contractArray(3 * i))
                     .month = CLng(contractArray(3 * i + 1))
                     .day = CLng(contractArray(3 * i + 2))
-                    .exDate = CDate(exDate)
+                    .exDate = DateTime.ParseExact(exDate, "d-MMM-yyyy", System.Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.AllowInnerWhite)
                 End With
                 ' A repeated year and month makes Add throw, which ends the loop in the outer
                 ' catch and leaves later dates unloaded.
@@ -633,7 +633,7 @@ Partial Public Class ContractInformation
                     futuresMonth.Remove(b)
                     futuresMonth.Add(b, b, i)
                     futuresMonth.Remove(a)
-                    futuresMonth.Add(a, a, j)
+                    futuresMonth.Add(a, a, , j - 1)
                     a = b
                 End If
             Next
