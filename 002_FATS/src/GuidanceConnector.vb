@@ -34,10 +34,12 @@ Public Class GuidanceConnector
             Dim s As String = sr.ReadLine
 
             ' Only the first success sets the shared address; later successes leave it alone.
-            If addressIsSet = False Then
-                addressIsSet = True
-                successGuidanceAddress = address
-            End If
+            SyncLock GetType(GuidanceConnector)
+                If addressIsSet = False Then
+                    successGuidanceAddress = address
+                    addressIsSet = True
+                End If
+            End SyncLock
 
             wh.Set()
 

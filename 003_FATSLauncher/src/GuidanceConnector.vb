@@ -33,10 +33,12 @@ Public Class GuidanceConnector
             webReader.ReadLine()
 
             'Set the static (global) Success Guidance Address
-            If Not GuidanceConnector.addressIsSet Then
-                GuidanceConnector.addressIsSet = True
-                GuidanceConnector.successGuidanceAddress = Me.address
-            End If
+            SyncLock GetType(GuidanceConnector)
+                If Not GuidanceConnector.addressIsSet Then
+                    GuidanceConnector.successGuidanceAddress = Me.address
+                    GuidanceConnector.addressIsSet = True
+                End If
+            End SyncLock
             wh.Set()
             webReader.Close()
             webReader = Nothing
