@@ -388,7 +388,7 @@ Public Class Order
                 ElseIf collectionType = Order.AMEND Then
                     foundNo = amendCollection(CStr(orderNo)).orderNo
                 End If
-                exist = True
+                exist = (collectionType >= Order.PENDING And collectionType <= Order.AMEND)
             ElseIf futuresType = Order.FUTURESTYPE_FOREIGN_FUTURES Then
                 If collectionType = Order.PENDING Then
                     foundNo = pendingCollectionFF(CStr(orderNo)).orderNo
@@ -401,7 +401,7 @@ Public Class Order
                 ElseIf collectionType = Order.AMEND Then
                     foundNo = amendCollectionFF(CStr(orderNo)).orderNo
                 End If
-                exist = True
+                exist = (collectionType >= Order.PENDING And collectionType <= Order.AMEND)
             End If
         Catch ex As ArgumentException
             exist = False
@@ -521,50 +521,56 @@ Public Class Order
                 ' A cancelled order is found through its done record, which carries the cancelled
                 ' order's number as referenceNo. Only the local lists are searched here.
                 If isLastEnteredOrderCancelled = True Then
-                    For Each _tmpOrder In doneCollection
-                        If _tmpOrder.referenceNo = Order.duplicateOrder.orderNo Then
-                            Try
-                                _prevOrderTime = Date.Parse(_tmpOrder.orderTime)
-                            Catch ex As Exception
-                                modLogFile.writeErrorLog("order", "createDuplicatedOrderMessage", ex, "Date.parse()", _tmpOrder.orderTime, False)
-                            End Try
-                            _hasFoundPrevOrder = True
-                            Exit For
-                        End If
-                    Next
-                Else
-                    ' An order that is not cancelled is looked for in the pending list first, then
-                    ' in the outstanding list.
-                    For Each _tmpOrder In pendingCollection
-                        If _tmpOrder.orderNo = Order.duplicateOrder.orderNo Then
-                            Try
-                                _prevOrderTime = Date.Parse(_tmpOrder.orderTime)
-                            Catch ex As Exception
-                                modLogFile.writeErrorLog("order", "createDuplicatedOrderMessage", ex, "Date.parse()", _tmpOrder.orderTime, False)
-                            End Try
-                            _hasFoundPrevOrder = True
-                            Exit For
-                        End If
-                    Next
-
-                    If _hasFoundPrevOrder = False Then
-                        For Each _tmpOrder In outstandingCollection
-                            If _tmpOrder.orderNo = Order.duplicateOrder.orderNo Then
+                    SyncLock _doneLock
+                        For Each _tmpOrder In doneCollection
+                            If _tmpOrder.referenceNo = Order.duplicateOrder.orderNo Then
                                 Try
                                     _prevOrderTime = Date.Parse(_tmpOrder.orderTime)
+                                    _hasFoundPrevOrder = True
                                 Catch ex As Exception
                                     modLogFile.writeErrorLog("order", "createDuplicatedOrderMessage", ex, "Date.parse()", _tmpOrder.orderTime, False)
                                 End Try
-                                _hasFoundPrevOrder = True
                                 Exit For
                             End If
                         Next
+                    End SyncLock
+                Else
+                    ' An order that is not cancelled is looked for in the pending list first, then
+                    ' in the outstanding list.
+                    SyncLock _pendingLock
+                        For Each _tmpOrder In pendingCollection
+                            If _tmpOrder.orderNo = Order.duplicateOrder.orderNo Then
+                                Try
+                                    _prevOrderTime = Date.Parse(_tmpOrder.orderTime)
+                                    _hasFoundPrevOrder = True
+                                Catch ex As Exception
+                                    modLogFile.writeErrorLog("order", "createDuplicatedOrderMessage", ex, "Date.parse()", _tmpOrder.orderTime, False)
+                                End Try
+                                Exit For
+                            End If
+                        Next
+                    End SyncLock
+
+                    If _hasFoundPrevOrder = False Then
+                        SyncLock _outstandingLock
+                            For Each _tmpOrder In outstandingCollection
+                                If _tmpOrder.orderNo = Order.duplicateOrder.orderNo Then
+                                    Try
+                                        _prevOrderTime = Date.Parse(_tmpOrder.orderTime)
+                                        _hasFoundPrevOrder = True
+                                    Catch ex As Exception
+                                        modLogFile.writeErrorLog("order", "createDuplicatedOrderMessage", ex, "Date.parse()", _tmpOrder.orderTime, False)
+                                    End Try
+                                    Exit For
+                                End If
+                            Next
+                        End SyncLock
                     End If
                 End If
 
                 ' The order number line appears only for numbers above 0, and the time line only
-                ' when a previous order was found. Account, contract, direction, price and
-                ' quantity always follow, using the arguments, not the stored order.
+                ' when a previous order was found and its time could be read. Account, contract,
+                ' direction, price and quantity always follow, using the arguments, not the stored order.
                 _message = langString(193) + vbNewLine + vbNewLine
 
                 If Order.duplicateOrder.orderNo > 0 Then
