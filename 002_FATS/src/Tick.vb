@@ -9,9 +9,9 @@ Public Class Tick
     Public doneTime As DateTime = Now()
     Public Overrides Function ToString() As String
         Dim sb As New System.Text.StringBuilder
-        ' The hh format is the 12-hour clock, so 13:05 prints as 01:05, and "#" rounds prices and
+        ' The HH format is the 24-hour clock, so 13:05 prints as 13:05, and "#" rounds prices and
         ' prints zero as an empty field.
-        sb.Append(Format(doneTime, "hh:mm"))
+        sb.Append(Format(doneTime, "HH:mm"))
         sb.Append(",")
         sb.Append(Format(bid, "#"))
         sb.Append(",")
