@@ -659,6 +659,11 @@ Public Class frm10DepthPopUp
         Dim tempStr As String
 
         Try
+            If getContractTradeType(txtCode.Text) = 10 AndAlso AllowFFMonitor = False Then
+                MessageBox.Show(langString(887), title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                changeDisplayContract(Contract_Global)
+                Exit Sub
+            End If
             If getContractTradeType(txtCode.Text) = 10 Then
 
                 Try
@@ -738,7 +743,7 @@ Public Class frm10DepthPopUp
                 'need to get multiplier for the enter order
                 multiplyer = 1
                 If Not modFrmMain.chkEnterOrder_AO.Checked Then
-                    If IsNumeric(.get_TextMatrix(.Row, .Col)) Then
+                    If IsNumeric(.get_TextMatrix(.Row, .Col)) AndAlso IsNumeric(.get_TextMatrix(0, .Col)) Then
                         Dim Mark_Up As Double
                         If modFrmMain.txtEnterOrder_ID.Text.Length > 0 Then
                             Dim NewOrderTradeType As Integer
@@ -767,8 +772,8 @@ Public Class frm10DepthPopUp
 
                         Dim currentPrice As Double
                         ' The price always comes from row 0 of the clicked column, so clicking a
-                        ' quantity cell fills in that level's price. The numeric check above,
-                        ' though, tests the clicked cell itself.
+                        ' quantity cell fills in that level's price. The numeric check above
+                        ' tests both the clicked cell and that price cell.
                         currentPrice = CDbl(.get_TextMatrix(0, .Col))
 
                         ' Columns 0 to 4 are the bid side and subtract the markup, while the ask
