@@ -160,7 +160,7 @@ Public Class frmChangeAlertOrder
                 txtPrice.Focus()
                 keepOpen = True
                 Exit Sub
-            ElseIf txtPrice.Text <= 0 Then
+            ElseIf Not IsNumeric(txtPrice.Text) OrElse txtPrice.Text <= 0 Then
                 MessageBox.Show(langString(37), title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 With txtPrice
                     .Focus()
