@@ -106,6 +106,7 @@ Public Class frmLogin
 
             frmConnectionTester.ShowDialog()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
