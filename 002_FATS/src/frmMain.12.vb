@@ -170,13 +170,12 @@ Partial Public Class frmMain
                             End Select
 
                             ' This blanking runs after the loop above, which can also write to row
-                            ' i. So an index row always ends with these columns empty, including
-                            ' the change set for Fid 11 earlier.
+                            ' i. So an index row always ends with these columns empty; the change
+                            ' set for Fid 11 earlier is kept.
                             fgMarketData.TextMatrix(i, idCol_BestBidPrice) = ""
                             fgMarketData.TextMatrix(i, idCol_BestAskPrice) = ""
                             fgMarketData.TextMatrix(i, idCol_Volume) = ""
                             fgMarketData.TextMatrix(i, idCol_vhclose) = ""
-                            fgMarketData.TextMatrix(i, idCol_ChangePrice) = ""
                             fgMarketData.TextMatrix(i, idCol_ChangePriceFuture) = ""
 
                         End If
@@ -192,6 +191,7 @@ l_next:
                 Next i
 
             Catch ex As Exception
+                If Not IsNothing(fgMarketData) Then fgMarketData.Redraw = VSFlex7N.RedrawSettings.flexRDDirect
                 writeErrorLog("frmMain", "fgMarketDataRefreshByField", ex, "", "", False)
             End Try
 
