@@ -239,6 +239,7 @@ Partial Public Class frmMain
                             End If
                         ElseIf Order.isOrderExist(futuresType, 3, newOrder.referenceNo) Then
                             Order.addOrderToCollections(futuresType, newOrder, orderNo, 4)
+                            Order.removeOrderFromCollections(futuresType, newOrder.referenceNo, 3)
                             fgOrderDoneAddFF(newOrder)
                         End If
 
@@ -330,7 +331,7 @@ Partial Public Class frmMain
 
                             Order.removeOrderFromCollections(futuresType, newOrder.referenceNo, 1)
                             Order.addOrderToCollections(futuresType, newOrder, orderNo, 4)
-                            If newOrder.inputBy = loginAccount OrElse Not chkOrder_MyOrderOnlyFF.Checked Then
+                            If newOrder.inputBy = loginAccountFF OrElse Not chkOrder_MyOrderOnlyFF.Checked Then
                                 Call fgOrderRefreshMainFF(True, True, False)
                                 fgOrderDoneAddFF(newOrder)
                             End If
