@@ -172,7 +172,7 @@ Partial Public Class frmMain
 
                 End Try
                 btnFFP_AvgDisplay.PerformClick()
-                cboMarketData_AvgAC.SelectAll()
+                cboFFP_AvgAC.SelectAll()
             End If
         Catch ex As Exception
             writeErrorLog("frmMain", "cboFF_AvgAC_KeyPress", ex, "", "", True)
