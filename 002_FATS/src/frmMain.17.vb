@@ -155,14 +155,18 @@ Partial Public Class frmMain
             With Me.fgFF_Price
                 .Redraw = VSFlex7N.RedrawSettings.flexRDNone  '抗閃燕 (2002/07/10)
 
-                ' A failure while unsubscribing one row is swallowed, so the grid is still cleared
-                ' and the connection is still dropped below.
+                ' A failure while unsubscribing one row is swallowed, so the later rows are still
+                ' unsubscribed, the grid is still cleared and the connection is still dropped below.
                 Try
 
                     ' Row 0 is the header. Column 14 holds the contract each data row is
                     ' subscribed to.
                     For r = 1 To .Rows - 1
-                        Call delMonitorContract(.TextMatrix(r, 14), True) 'note DNA
+                        Try
+                            Call delMonitorContract(.TextMatrix(r, 14), True) 'note DNA
+                        Catch ex As Exception
+
+                        End Try
                     Next
                 Catch ex As Exception
 
@@ -243,8 +247,7 @@ Partial Public Class frmMain
             ' encrypted form as key.
             Dim user As String = roConnector.GetEncryptStr(loginAccount)
             Dim sWeb As String = AdvChartWeb(1) & "?id=" & loginAccount & "&key=" & user & "&src=Charting"
-            ' This is late-bound. Any failure here or below is swallowed, so no window opens and
-            ' nothing is logged.
+            ' This is late-bound. Any failure here or below is logged.
             Dim ie As SHDocVw.InternetExplorer = CreateObject("InternetExplorer.Application")
             ie.Navigate2(sWeb)
             ie.Resizable = True
@@ -254,7 +257,7 @@ Partial Public Class frmMain
             ie.Visible = True
             ie.Document.title = "Cyrirel Chart - Beta Version"
         Catch ex As Exception
-
+            Call writeErrorLog("frmMain", "OpenIE", ex, "", "", False)
         End Try
 
     End Sub
