@@ -45,6 +45,7 @@ Partial Class frmMain
         Me.lblRecoveringOrder.Location = New System.Drawing.Point(880, 1)
         Me.lblRecoveringOrder.Name = "lblRecoveringOrder"
         Me.lblRecoveringOrder.Size = New System.Drawing.Size(24, 19)
+        Me.lblRecoveringOrder.AutoSize = True
         Me.lblRecoveringOrder.TabIndex = 60
         Me.lblRecoveringOrder.Text = "Recovering Orders..."
         Me.lblRecoveringOrder.Visible = False
