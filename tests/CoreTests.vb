@@ -82,6 +82,9 @@ Public Class CoreTests
             processLF(lf(900041, 900041, 1, 0, "OPNO"), lf(900042, 900042, 1, 0, "RJOG"))
             Assert.False(inList(Order.NEEDAPPROVAL, 900041) OrElse inList(Order.NEEDAPPROVAL, 900042))
             Assert.True(inList(Order.PENDING, 900041) AndAlso inList(Order.DONE, 900042))
+            ' The testing user's orders go to the pending list, not to approval.
+            processLF(lf(900043, 900043, 1, 0, "PANO").Replace("DEALER2", "TESTING1"))
+            Assert.True(inList(Order.PENDING, 900043) AndAlso Not inList(Order.NEEDAPPROVAL, 900043))
         Finally
             isSupervisor = wasSupervisor
         End Try

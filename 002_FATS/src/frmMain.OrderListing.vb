@@ -118,7 +118,7 @@ Partial Public Class frmMain
                         objOrderA = Order.getOrderFromCollections(futuresType, lOrderNo, 1)
                         objOrderA.status = objOrder.status
 
-                        fgOrderRefreshMain(False, False, True, False)
+                        fgOrderRefreshMain(False, True, False, False)
                     End If
 
                     ' Introducing Callback function
@@ -130,7 +130,7 @@ Partial Public Class frmMain
                 Case "PANO"
                     ' Procesisng Permanent Order 
                     ' Detail Accept with User Name
-                    If isSupervisor = True AndAlso objOrder.accountNo.Trim.ToUpper.Equals(INPUT_BY_TESTING1_ORDER) = False Then
+                    If isSupervisor = True AndAlso objOrder.inputBy.Trim.ToUpper.Equals(INPUT_BY_TESTING1_ORDER) = False Then
                         If Order.isOrderExist(futuresType, 3, lOrderNo) = False Then
                             If orderRequireSound = True Then
                                 playSoundFile2(Application.StartupPath & "\Approve.wav")
