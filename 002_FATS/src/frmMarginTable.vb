@@ -190,8 +190,8 @@ Public Class frmMarginTable
                             ' gives Mid(4, 5) = "12345". A non-numeric middle makes CDec throw,
                             ' and fgMarginRefresh is then skipped.
                             Decimal_Temp = CDec(Strings.Mid(tempContractColl.Item(g), 4, (Len(tempContractColl.Item(g))) - 5))
-                            If (Decimal_Temp >= temp) Then
-                                Decimal_Temp = temp
+                            If (g = 1 Or Decimal_Temp < temp) Then
+                                temp = Decimal_Temp
                                 intNewFrontMonth = g
 
                             End If
@@ -303,8 +303,8 @@ Public Class frmMarginTable
                             ' Same extraction as in DefaultFilter. It throws on a non-numeric
                             ' middle, which leaves the grid showing the previous list.
                             Decimal_Temp = CDec(Strings.Mid(tempContractColl.Item(g), 4, (Len(tempContractColl.Item(g))) - 5))
-                            If (Decimal_Temp >= temp) Then
-                                Decimal_Temp = temp
+                            If (g = 1 Or Decimal_Temp < temp) Then
+                                temp = Decimal_Temp
                                 intNewFrontMonth = g
 
                             End If
