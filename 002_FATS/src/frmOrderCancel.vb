@@ -191,7 +191,7 @@ Public Class frmOrderCancel
                             End If
                         End If
                     Else
-                        If MessageBox.Show(langString(771).Replace("XXXXX", Me.txtPriceDetails.Text), langString(17), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
+                        If MessageBox.Show(langString(771).Replace("XXXXX", inputOrder.contractCode), langString(17), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
                             Me.Close()
                             Exit Sub
                         End If
