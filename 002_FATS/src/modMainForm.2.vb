@@ -474,13 +474,13 @@ Partial Module modMainForm
                 Next
             End If
 
-            ' A failure while recovering foreign futures orders is ignored, so the local orders
+            ' A failure while recovering foreign futures orders is logged, so the local orders
             ' already loaded stay and the function still returns True.
             Try
                 ' Retrieve All Foreign Futures Order
                 If FFEnabled And isFFTradable Then _recoverAllOrderFF()
             Catch ex As Exception
-
+                writeErrorLog("modMainForm", "recoverAllOrder", ex, "recoverAllOrderFF", "", True)
             End Try
 
             recoverAllOrder = True
