@@ -243,7 +243,7 @@ Partial Module modMainForm
                 If account.status = "A" AndAlso account.haveOrderFF AndAlso account.accountCodeFF <> "" Then
                     reply = ff_rm_service.FFAllOrder(account.accountCodeFF)
 
-                    Dim entries() As String = Split(reply, "~:~")
+                    Dim entries() As String = If(String.IsNullOrEmpty(reply), New String() {}, Split(reply, "~:~"))
                     Dim count As Integer
                     ' The reply is read as whole records of 22 "~:~"-separated fields. A shorter
                     ' tail indexes past the end and raises.
@@ -404,6 +404,7 @@ Partial Module modMainForm
                     Next
                 End If
             Next
+            Return True
 
         Catch e As Exception
             writeErrorLog("modMainForm", "_recoverAllOrderFF", e, "", "", False)
