@@ -189,7 +189,7 @@ Partial Module modMainForm
 
                 ' Four fields per account; the fourth holds the account type as its first
                 ' character and the order flag as its last. Any error, such as a repeated code or
-                ' a short last group, is swallowed, and accounts added before it are kept.
+                ' a short last group, is logged, and accounts added before it are kept.
                 For i = 0 To AccountListAll.Length - 1 Step 4
                     accountRecord = New AccountInformation
                     With accountRecord
@@ -206,6 +206,7 @@ Partial Module modMainForm
                     End With
                 Next
             Catch ex1 As Exception
+                writeErrorLog("modMainForm", "_getAccountsFF", ex1, "", "", True)
             End Try
 
         Catch ex As Exception
@@ -556,11 +557,11 @@ Partial Module modMainForm
 #End Region
 
     Public Sub pollSystemMessage()
+        ' Static, so messages accumulate across calls, and their count is what GetMessage
+        ' receives next.
+        Static systemMessageCollection As Collection = New Collection
         Try
             Dim x As Integer
-            ' Static, so messages accumulate across calls, and their count is what GetMessage
-            ' receives next.
-            Static systemMessageCollection As Collection = New Collection
 
             Dim webConn As RM_FATS.RMService = modConnector_LF.getInstance
 
@@ -631,10 +632,11 @@ Partial Module modMainForm
 
         Catch ex As Exception
             writeErrorLog("modMainForm", "pollSystemMessage", ex, "", "", True)
-            ' The collection is not cleared here, so messages already stored are not rendered
-            ' again after this reset.
+            ' The collection is cleared as well, so the next poll fetches the agreement and
+            ' renders all messages again after this reset.
             messageAgreement = ""
             messageServiceProvider = ""
+            systemMessageCollection.Clear()
         End Try
     End Sub
 
