@@ -100,10 +100,13 @@ Partial Module modMainForm
         Dim obj2 As String
 
         Dim count As Integer = 0
+        Dim m_ssClient As System.Net.WebClient = Nothing
+        Dim fileStream As System.IO.Stream = Nothing
+        Dim reader As System.IO.StreamReader = Nothing
         Try
-            Dim m_ssClient As New System.Net.WebClient
-            Dim fileStream As System.IO.Stream = m_ssClient.OpenRead(GuidanceConnector.successGuidanceAddress)
-            Dim reader As New System.IO.StreamReader(fileStream)
+            m_ssClient = New System.Net.WebClient
+            fileStream = m_ssClient.OpenRead(GuidanceConnector.successGuidanceAddress)
+            reader = New System.IO.StreamReader(fileStream)
             obj2 = reader.ReadLine
             WebService_LF_Address = ""
             WebService_FF_Address = ""
@@ -152,6 +155,10 @@ Partial Module modMainForm
             disabledAccountCollection = New Collection
 
             writeErrorLog("modMainForm", "initGuidanceParameter", ex, "", "", False)
+        Finally
+            If Not IsNothing(reader) Then reader.Close()
+            If Not IsNothing(fileStream) Then fileStream.Close()
+            If Not IsNothing(m_ssClient) Then m_ssClient.Dispose()
         End Try
 
         If System.IO.File.Exists("gifnoc.bew") Then
@@ -252,9 +259,10 @@ Partial Module modMainForm
                     End If
 
                     Dim success As Boolean = True
+                    Dim outFile As System.IO.BinaryWriter = Nothing
+                    Dim inFile As System.IO.BinaryReader = Nothing
+                    Dim myHttpWebResponse As HttpWebResponse = Nothing
                     Try
-                        Dim outFile As System.IO.BinaryWriter
-                        Dim inFile As System.IO.BinaryReader
                         Dim myContentLength As Integer
                         Dim InternetPage As Byte() = New Byte(1025) {}
                         Dim intSize As Integer
@@ -263,7 +271,6 @@ Partial Module modMainForm
 
                         Dim myHttpWebRequest As HttpWebRequest
                         myHttpWebRequest = DirectCast(WebRequest.Create(parm(1)), HttpWebRequest)
-                        Dim myHttpWebResponse As HttpWebResponse
                         myHttpWebResponse = DirectCast(myHttpWebRequest.GetResponse(), HttpWebResponse)
                         myContentLength = CInt(myHttpWebResponse.ContentLength)
                         If myContentLength = 0 Then
@@ -300,6 +307,7 @@ Partial Module modMainForm
                                         System.IO.File.Move(filename & ".update", filename)
                                     Else
                                         writeErrorLog("modMainForm", "updateLauncher", Nothing, "file " & filename & " file size different", "", False)
+                                        success = False
                                     End If
                                 End If
                             Else
@@ -308,10 +316,14 @@ Partial Module modMainForm
                                 End If
                             End If
                         End If
-                        launcherUpdated = True
+                        launcherUpdated = success
                     Catch exWeb As WebException
                         writeErrorLog("modMainForm", "updateLauncher", exWeb, "", "", False)
                         launcherUpdated = False
+                    Finally
+                        If Not IsNothing(outFile) Then outFile.Close()
+                        If Not IsNothing(inFile) Then inFile.Close()
+                        If Not IsNothing(myHttpWebResponse) Then myHttpWebResponse.Close()
                     End Try
                 End If
             Else
@@ -352,7 +364,7 @@ Partial Module modMainForm
                 description = description.Substring(0, 255)
             End If
             Dim FATSLauncher As RM_FATS.RMService = modConnector_LF.getInstance()
-            FATSLauncher.WriteErrorLog(loginAccount, description, Format(Now, "yyyy/mmm/d hh:mm:ss tt"), "S")
+            FATSLauncher.WriteErrorLog(loginAccount, description, Format(Now, "yyyy/MMM/d hh:mm:ss tt"), "S")
         Catch ex As Exception
             writeErrorLog("modMainForm", "writeServerLog", ex, description, "", False)
         End Try
