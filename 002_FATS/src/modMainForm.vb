@@ -109,7 +109,7 @@ Partial Module modMainForm
 
     Public WDSIPLocalFutures As String = "http://203.0.113.204:80"
     ''' <summary>
-    ''' -1 marks a connection that is not open; gracefulDisconnect skips only that value.
+    ''' -1 marks a connection that is not open; gracefulDisconnect skips it.
     ''' </summary>
     Public connIDLocalFutures As Integer = -1
     Public localFuturesFID() As Integer
@@ -128,7 +128,7 @@ Partial Module modMainForm
     ' For local futures advance
     Public WDSIPFUTADV As String = "http://203.0.113.204:80"
     ''' <summary>
-    ''' This starts at -2, which is not the -1 that gracefulDisconnect skips.
+    ''' This starts at -2, which gracefulDisconnect also treats as not open.
     ''' </summary>
     Public connIDFUTADV As Integer = -2
     Public FUTADVFID() As Integer = {1}
@@ -719,7 +719,7 @@ Partial Module modMainForm
                 Call SLS_DisconnectWDS(connIDOption)
             End If
 
-            If connIDStockFutures <> -1 Then
+            If connIDStockFutures <> -1 AndAlso connIDStockFutures <> -2 Then
                 Call SLS_DisconnectWDS(connIDStockFutures)
             End If
 
@@ -731,15 +731,16 @@ Partial Module modMainForm
                 Call SLS_DisconnectWDS(connIDForeignFutures)
             End If
 
-            If connIDFUTADV <> -1 Then
+            If connIDFUTADV <> -1 AndAlso connIDFUTADV <> -2 Then
                 Call SLS_DisconnectWDS(connIDFUTADV)
             End If
 
-            If connIDLocalFutures20 <> -1 Then
+            If connIDLocalFutures20 <> -1 AndAlso connIDLocalFutures20 <> -2 Then
                 Call SLS_DisconnectWDS(connIDLocalFutures20)
             End If
 
         Catch ex As Exception
+            Call modLogFile.writeErrorLog("modMainForm", "gracefulDisconnect", ex, "", "", False)
         End Try
     End Sub
 #End Region
