@@ -66,6 +66,9 @@ Module modMisc
                     objWebResponse = Nothing
                     objWebRequest = Nothing
                     bolCanFetch = True
+                Catch ex As WebException
+                    If ex.Response IsNot Nothing Then ex.Response.Close()
+                    bolCanFetch = False
                 Catch ex As Exception
                     bolCanFetch = False
                 End Try
@@ -142,7 +145,7 @@ Module modMisc
             End If
 
             'if non-numeric character is entered and is not + -sign
-            If Not IsNumeric(combo.Text) Then
+            If Not IsNumeric(combo.Text) AndAlso combo.Text.Length <> 0 Then
                 'if this character is not a back space character (backspace is checked because user wants to delete some characters)
                 If Not isBackspace(e.KeyChar) Then
                     e.Handled = True
@@ -189,7 +192,7 @@ Module modMisc
                     ElseIf Asc(e.KeyChar) = 45 Then 'minus key
                         'check whether there is exceed the range
                         If range = POSITIVE_AND_ZERO_ONLY Then
-                            If CDbl(txtbox.Text) >= 1 Then
+                            If CDbl(txtbox.Text) >= deltaChange Then
                                 txtbox.Text = CStr(CLng(txtbox.Text) - deltaChange)
                             End If
                         ElseIf range = POSITIVE_ONLY Then
@@ -245,6 +248,9 @@ Module modMisc
                         ' removes the current selection and is itself discarded. Empty text falls
                         ' through, so a first character can be typed.
                         GoTo entered
+                    ElseIf isPlusOrMinus(e.KeyChar) Then
+                        e.Handled = True
+                        Exit Sub
                     End If
                 End If
             End If
@@ -432,6 +438,8 @@ entered:
                             col.Add(currentNumber, Nothing, Nothing, Nothing)
                         End If
                     Next currentNumber
+                Catch ex As System.OverflowException
+
                 Catch ex As System.FormatException
 
                 End Try
@@ -446,6 +454,8 @@ entered:
                         col.Add(startNumber, Nothing, Nothing, Nothing)
                     End If
 
+
+                Catch ex As System.OverflowException
 
                 Catch ex As System.FormatException
 
