@@ -6,12 +6,14 @@ Module modProcess
     Private Sub createRegistryKey()
         Dim regkey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Cyrirel Securities")
         If IsNothing(regkey) Then
-            Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\Cyrirel Securities")
+            regkey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\Cyrirel Securities")
         End If
+        regkey.Close()
         regkey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Cyrirel Securities\FATS.NET")
         If IsNothing(regkey) Then
-            Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\Cyrirel Securities\FATS.NET")
+            regkey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\Cyrirel Securities\FATS.NET")
         End If
+        regkey.Close()
     End Sub
     Public Sub writeProcessIDToRegistry(ByVal key As String, ByVal id As Integer)
         createRegistryKey()
@@ -19,10 +21,13 @@ Module modProcess
         ' The id is stored under the given value name, replacing any earlier id stored under that
         ' name.
         regkey.SetValue(key, id)
+        regkey.Close()
     End Sub
     Public Function getProcessIDFromRegistry(ByVal key As String) As Integer
         Dim regkey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Cyrirel Securities\FATS.NET", False)
+        If IsNothing(regkey) Then Exit Function
         getProcessIDFromRegistry = regkey.GetValue(key)
+        regkey.Close()
     End Function
     ''' <summary>
     ''' Lists running processes for each name, leaving out this process by Id. A name given twice
