@@ -165,7 +165,10 @@ Module modSettings
                         If contractCode.Length > 0 Then
                             ' Lines are trimmed and blank ones skipped. The code is both the value
                             ' and the key.
-                            userDefinedContracts(i).Add(contractCode, contractCode)
+                            Try
+                                userDefinedContracts(i).Add(contractCode, contractCode)
+                            Catch ex As ArgumentException
+                            End Try
                         End If
                         contractCode = f.ReadLine
                     End While
@@ -298,16 +301,18 @@ Module modSettings
                         AC.telephone = splitLine(1)
                         AC.nickName = CStr(j)
                         j = j + 1
-                    Else
+                    ElseIf splitLine.Length >= 3 Then
                         ' Three or more fields are read as nick name, account code and telephone;
                         ' any further fields are ignored.
                         AC = New AccountInformation
                         AC.nickName = splitLine(0)
                         AC.accountCode = splitLine(1)
                         AC.telephone = splitLine(2)
+                    Else
+                        AC = Nothing
                     End If
 
-                    If AC.nickName.Length > 0 Then
+                    If IsNothing(AC) = False AndAlso AC.nickName.Length > 0 Then
                         Try
                             ' Keyed by nick name, with the account code as value. A repeated nick
                             ' name keeps the first account.
@@ -316,11 +321,13 @@ Module modSettings
                         End Try
                     End If
 
-                    Try
-                        ' Keyed by account code, so a repeated code keeps the first entry.
-                        AccountInformation.userSetCollection.Add(AC, AC.accountCode)
-                    Catch ex As Exception
-                    End Try
+                    If IsNothing(AC) = False Then
+                        Try
+                            ' Keyed by account code, so a repeated code keeps the first entry.
+                            AccountInformation.userSetCollection.Add(AC, AC.accountCode)
+                        Catch ex As Exception
+                        End Try
+                    End If
 
                     line = sr.ReadLine
                     i = i + 1
@@ -572,6 +579,8 @@ Module modSettings
 
                     line = f.ReadLine
                 End While
+                f.Close()
+                f = Nothing
             End If
         Catch ex As Exception
 
@@ -689,6 +698,8 @@ Module modSettings
             orderRequireSound = True
             orderRequireCheckDeviation = True
             orderDeviationWarning = 100
+            orderRequireCheckDeviation_Stock = True
+            orderDeviationWarning_Stock = 5
             orderRequireCheckDuplicate = True
             orderRequireConfirmation = True
             showTendencyBars = False
@@ -1347,7 +1358,7 @@ Module modSettings
                         PU10dF.AddNew(CInt(separated(0)), CInt(separated(1)), CInt(separated(2)), CInt(separated(3)), Trim(separated(4)), Trim(separated(5)), frm)
                     Else
                         Dim PU10dF As New FormLocation
-                        PU10dF.AddNew(0, 0, 0, 0, Trim(separated(4)), "F", frm)
+                        PU10dF.AddNew(0, 0, 0, 0, If(separated.Length > 4, Trim(separated(4)), ""), "F", frm)
 
                     End If
                 Next
