@@ -279,9 +279,8 @@ Module modSlingShot2
     Private m_myFieldListUpdateCallBack As FieldListUpdateCallBack
     Public Function SLS_GetListOfFields(ByVal id As Integer, ByVal svcStr As String, ByVal key As String, ByVal address As FieldListUpdateCallBack) As Boolean
         m_myFieldListUpdateCallBack = address
-        ' The native result is discarded, and the function returns True whatever happened.
-        GetFieldList(id, svcStr, key, m_myFieldListUpdateCallBack)
-        Return True
+        ' The native result is returned to the caller.
+        Return GetFieldList(id, svcStr, key, m_myFieldListUpdateCallBack)
     End Function
     ''' <summary>
     ''' Monitors a record(contract), if no fields are specified it defaults to ALL fields avaliable, 
@@ -297,8 +296,12 @@ Module modSlingShot2
     Public Function SLS_MonitorRecord(ByVal id As Integer, ByVal StrSvc As String, ByVal StrKey As String, ByRef fields As Integer()) As Integer
         Try
             ' Passing fields(0) ByRef hands the native side the address of the first element, and
-            ' it reads fields.Length consecutive Integers from there. An empty array throws on
-            ' fields(0). The error is logged, and the function then returns 0.
+            ' it reads fields.Length consecutive Integers from there. An empty array passes no
+            ' fields, which requests all fields.
+            If fields.Length = 0 Then
+                Dim noFid As Integer = 0
+                Return MonitorRecord(id, StrSvc, StrKey, 0, noFid)
+            End If
             Return MonitorRecord(id, StrSvc, StrKey, fields.Length, fields(0))
         Catch e As Exception
             writeErrorLog("modSlingShot2", "SLS_MonitorRecord", e, StrSvc, StrKey, True)
@@ -316,7 +319,11 @@ Module modSlingShot2
     ''' <remarks></remarks>
     Public Function SLS_UnMonitorRecord(ByVal id As Integer, ByVal StrSvc As String, ByVal StrKey As String, ByRef fields As Integer()) As Integer
         Try
-            ' Same layout rule as SLS_MonitorRecord. An empty array is logged and returns 0.
+            ' Same layout rule as SLS_MonitorRecord. An empty array passes no fields, for all fields.
+            If fields.Length = 0 Then
+                Dim noFid As Integer = 0
+                Return UnmonitorRecord(id, StrSvc, StrKey, 0, noFid)
+            End If
             Return UnmonitorRecord(id, StrSvc, StrKey, fields.Length, fields(0))
         Catch e As Exception
             writeErrorLog("modSlingShot2", "SLS_UnMonitorRecord", e, StrSvc, StrKey, True)
@@ -366,8 +373,8 @@ Module modSlingShot2
     ''' <remarks></remarks>
     Public Function SLS_ResumeUpdate(ByVal id As Integer, ByVal SvcStr As String, ByVal StrKey As String) As Integer
         Try
-            ' The native return code is dropped, and the function returns 0.
-            ResumeUpdate(id, SvcStr, StrKey)
+            ' The native return code is passed back to the caller.
+            Return ResumeUpdate(id, SvcStr, StrKey)
         Catch e As Exception
             writeErrorLog("modSlingShot2", "SLS_ResumeUpdate", e, "", "", True)
         End Try
