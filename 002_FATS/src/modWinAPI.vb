@@ -6,7 +6,7 @@ Module modWinAPI
 
     Public Declare Auto Sub PlaySound Lib "winmm.dll" Alias "PlaySound" _
         (<MarshalAs(UnmanagedType.VBByRefStr)> ByRef filename As String, _
-        ByVal hmodule As Long, _
+        ByVal hmodule As IntPtr, _
         ByVal dword As Integer)
 
     Private Const MAX_PATH As Long = 260
@@ -15,9 +15,9 @@ Module modWinAPI
         Alias "mciSendStringA" _
         (ByVal lpstrCommand As String, _
         ByVal lpstrReturnString As String, _
-        ByVal uReturnLength As Long, _
-        ByVal hwndCallback As Long) _
-        As Long
+        ByVal uReturnLength As Integer, _
+        ByVal hwndCallback As IntPtr) _
+        As Integer
 
     Public Declare Unicode Function GetShortPathName Lib "kernel32.dll" Alias "GetShortPathNameW" (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.VBByRefStr)> ByRef lpszLongPath As String, ByVal lpszShortPath As System.Text.StringBuilder, ByVal cchBuffer As Integer) As Integer
 
@@ -28,7 +28,8 @@ Module modWinAPI
     ''' </summary>
     Public Function playSoundFile(ByVal filename As String) As Boolean
         Try
-            PlaySound(filename, 0, SND_FILENAME Or SND_ASYNC)
+            PlaySound(filename, IntPtr.Zero, SND_FILENAME Or SND_ASYNC)
+            Return True
         Catch e As Exception
             writeErrorLog("modWinAPI", "PlaySound", e, filename, "", False)
         End Try
@@ -62,6 +63,6 @@ Module modWinAPI
         ' The short form has no spaces, so MCI reads the whole path as one argument after "play".
         cmd = "play " & getShortFileName(filename)
         aliasName = "" ' An empty alias: Mono cannot marshal Nothing as a ByVal String.
-        mciSendString(cmd, aliasName, 0, 0)
+        mciSendString(cmd, aliasName, 0, IntPtr.Zero)
     End Sub
 End Module

@@ -4,12 +4,12 @@
  * no short form: the path comes back unchanged). */
 
 /* user32: there is no window manager to ask; report success. */
-long SetForegroundWindow(long hwnd) { (void)hwnd; return 1; }
+int SetForegroundWindow(int hwnd) { (void)hwnd; return 1; }
 
 /* winmm */
-int PlaySound(const char *name, long hmod, int flags) { (void)name; (void)hmod; (void)flags; return 1; }
+int PlaySound(const char *name, void *hmod, int flags) { (void)name; (void)hmod; (void)flags; return 1; }
 
-long mciSendStringA(const char *cmd, char *ret, long retLen, long hwnd) {
+int mciSendStringA(const char *cmd, char *ret, int retLen, void *hwnd) {
     (void)cmd; (void)hwnd;
     if (ret && retLen > 0) ret[0] = 0;
     return 0;
