@@ -111,7 +111,7 @@ Public Class frmCloseProcess
             ' This half-second pause is taken even when the process exited at once.
             Thread.Sleep(500)
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 End Class
