@@ -39,7 +39,7 @@ Public Class frmLauncher
 
     '--------------------------------------------------------------------------------------------------utility function------------------------------------------------------
 
-    Declare Function SetForegroundWindow Lib "user32" (ByVal hwnd As Long) As Long
+    Declare Function SetForegroundWindow Lib "user32" (ByVal hwnd As Integer) As Integer
 
     Private Sub frmLauncher_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Check if window is already running by reading register for previous runs, otherwise terminate all processes and reset register
@@ -154,7 +154,7 @@ Public Class frmLauncher
             Dim hwnd As IntPtr = p.MainWindowHandle
             SetForegroundWindow(hwnd.ToInt32())
 
-            Me.Close()
+            Me.Invoke(New MethodInvoker(AddressOf Me.Close))
         End Try
     End Sub
 
@@ -256,6 +256,7 @@ Public Class frmLauncher
                     If totalbytes = 0 Then
                         MessageBox.Show("Error in connecting! No file exists in server!")
                         programUpdated = False
+                        httpResp.Close()
                         Exit For
                     End If
 
@@ -264,33 +265,38 @@ Public Class frmLauncher
                     Dim readBytes As Integer
 
 
-                    Dim writer As New BinaryWriter(New FileStream(filesName(count) & ".update", FileMode.Create, FileAccess.Write, FileShare.None))
-                    Dim reader As New BinaryReader(httpResp.GetResponseStream())
+                    Dim writer As BinaryWriter = Nothing
+                    Dim reader As BinaryReader = Nothing
+                    Try
+                        writer = New BinaryWriter(New FileStream(filesName(count) & ".update", FileMode.Create, FileAccess.Write, FileShare.None))
+                        reader = New BinaryReader(httpResp.GetResponseStream())
 
-                    Me.Invoke(New updateStatusBarDelegate(AddressOf Me.updateStatusBar), 0)
-                    Me.Invoke(New updateCurrentProgressDelegate(AddressOf updateCurrentProgress), "Downloading " & filesName(count))
+                        Me.Invoke(New updateStatusBarDelegate(AddressOf Me.updateStatusBar), 0)
+                        Me.Invoke(New updateCurrentProgressDelegate(AddressOf updateCurrentProgress), "Downloading " & filesName(count))
 
-                    readBytes = reader.Read(buffer, 0, readSize)
-                    downloadedBytes += readBytes
-                    While (readBytes > 0)
-                        writer.Write(buffer, 0, readBytes)
-                        writer.Flush()
                         readBytes = reader.Read(buffer, 0, readSize)
-                        downloadedBytes = downloadedBytes + readBytes
-                        If downloadedBytes > (progresscount * progressdivider) Then
-                            Me.BeginInvoke(New updateStatusBarDelegate(AddressOf Me.updateStatusBar), CType(downloadedBytes, Double) / CType(totalbytes, Double) * 1)
-                            progresscount += 1
-                        End If
-                    End While
-                    writer.Flush()
-                    writer.Close()
-                    writer = Nothing
-                    reader.Close()
-                    reader = Nothing
+                        downloadedBytes += readBytes
+                        While (readBytes > 0)
+                            writer.Write(buffer, 0, readBytes)
+                            writer.Flush()
+                            readBytes = reader.Read(buffer, 0, readSize)
+                            downloadedBytes = downloadedBytes + readBytes
+                            If downloadedBytes > (progresscount * progressdivider) Then
+                                Me.BeginInvoke(New updateStatusBarDelegate(AddressOf Me.updateStatusBar), CType(downloadedBytes, Double) / CType(totalbytes, Double) * 1)
+                                progresscount += 1
+                            End If
+                        End While
+                        writer.Flush()
+                    Finally
+                        If Not writer Is Nothing Then writer.Close()
+                        writer = Nothing
+                        If Not reader Is Nothing Then reader.Close()
+                        reader = Nothing
 
 
-                    httpResp.Close()
-                    httpResp = Nothing
+                        httpResp.Close()
+                        httpResp = Nothing
+                    End Try
 
                 Next
 
@@ -303,6 +309,8 @@ Public Class frmLauncher
                                     File.Delete(filesName(count))
                                 End If
                                 File.Move(filesName(count) & ".update", filesName(count))
+                            Else
+                                programUpdated = False
                             End If
                         End If
 
@@ -317,6 +325,7 @@ Public Class frmLauncher
 
             Catch ex As Exception
                 MessageBox.Show(ex.ToString)
+                programUpdated = False
             End Try
 
         Finally
@@ -349,7 +358,7 @@ Public Class frmLauncher
             For count As Integer = 0 To filesName.Length - 1
                 If filesName(count).EndsWith(".bat") Then
                     Dim startInfo As System.Diagnostics.ProcessStartInfo = New ProcessStartInfo(filesName(count))
-                    startInfo.RedirectStandardOutput = True
+                    startInfo.RedirectStandardOutput = False
                     startInfo.WindowStyle = ProcessWindowStyle.Hidden
                     startInfo.UseShellExecute = False
 
@@ -430,15 +439,21 @@ Public Class frmLauncher
 
 
             Dim myClient As WebClient = New WebClient()
-            Dim myStream As Stream = myClient.OpenRead(GuidanceConnector.successGuidanceAddress)
-            Dim sr As StreamReader = New StreamReader(myStream)
-            Dim strFileInfo() As String = Split(sr.ReadLine(), "~:~")
-            If strFileInfo.Length >= 1 Then
-                Me.SOAPAddress = strFileInfo(0)
-            End If
-            sr.Close()
-            sr = Nothing
-            myClient.Dispose()
+            Dim myStream As Stream = Nothing
+            Dim sr As StreamReader = Nothing
+            Try
+                myStream = myClient.OpenRead(GuidanceConnector.successGuidanceAddress)
+                sr = New StreamReader(myStream)
+                Dim strFileInfo() As String = Split(sr.ReadLine(), "~:~")
+                If strFileInfo.Length >= 1 Then
+                    Me.SOAPAddress = strFileInfo(0)
+                End If
+            Finally
+                If Not sr Is Nothing Then sr.Close()
+                sr = Nothing
+                If Not myStream Is Nothing Then myStream.Close()
+                myClient.Dispose()
+            End Try
 
         Catch ex As WebException
         Catch ex As Exception
