@@ -616,10 +616,10 @@ Partial Public Class ContractInformation
                 b = CStr(futuresMonth(j))
 
                 c = Right(a, 2)
-                mthStr = Right(c, 1)
-                aValue = getYearFromCode(mthStr) * 100
-                yearStr = Left(c, 1)
-                aValue = aValue + getFuturesMonthIndexFromCode(yearStr)
+                yearStr = Right(c, 1)
+                aValue = getYearFromCode(yearStr) * 100
+                mthStr = Left(c, 1)
+                aValue = aValue + getFuturesMonthIndexFromCode(mthStr)
 
                 c = Right(b, 2)
                 yearStr = Right(c, 1)
