@@ -3,6 +3,6 @@
 set -e
 cd "$(dirname "$0")"
 bash stubs/build.sh
-for p in 001_AxVSFlex7/src stubs/ActiveX 002_FATS/src 003_FATSLauncher/src tests; do
+for p in AxVSFlex7N stubs/ActiveX FATS FATS_Launcher tests; do
   dotnet build "$p" -c Release -nologo -v q
 done

@@ -10,8 +10,8 @@ export STUB_PORT=${STUB_PORT:-18081} STUB_UPDATES=${STUB_UPDATES:-$PWD/stubs/bin
 export SLCSTUB_FEED=${SLCSTUB_FEED:-$run/feed.txt} MONO_IOMAP=all MONO_CONFIG=$PWD/stubs/bin/mono.config
 export FONTCONFIG_FILE=$PWD/stubs/fonts.conf
 host=http://127.0.0.1:$STUB_PORT
-cp -r 003_FATSLauncher/src/bin/Release/net48/. "$run"
-[ ! -d 002_FATS/src/bin/Release/net48 ] || cp -r 002_FATS/src/bin/Release/net48/. "$run"
+cp -r FATS_Launcher/bin/Release/net48/. "$run"
+[ ! -d FATS/bin/Release/net48 ] || cp -r FATS/bin/Release/net48/. "$run"
 printf 'SOAP_ADD = %s\nSOAP_ADD_FF = %s\nGUIDANCE_ADD = %s\n' "$host/ATrader/RM.asmx" "$host/ATrader/RMFF.asmx" "$host/ats/fatsip.asp" > "$run/gifnoc.bew"
 echo "WDSIP = 127.0.0.1" > "$run/WDSIP.CFG"
 touch "$SLCSTUB_FEED"

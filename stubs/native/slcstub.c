@@ -1,4 +1,4 @@
-/* Stand-in for SLCClientAPI.dll, the quote feed library declared in 002_FATS/src/modSlingShot2.vb,
+/* Stand-in for SLCClientAPI.dll, the quote feed library declared in FATS/modSlingShot2.vb,
  * for Mono on Linux (mapped by stubs/mono.config). It never opens the address it is given. Its data
  * source is the feed file named by $SLCSTUB_FEED, one field a line: service<TAB>key<TAB>fid<TAB>value
  * (the value is the rest of the line; a line starting with '#' is a comment). A follower thread reads
