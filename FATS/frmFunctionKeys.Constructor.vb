@@ -5,7 +5,7 @@ Partial Public Class frmFunctionKeys
         InitializeComponent()
     End Sub
 
-    ' Created by InitializeComponent (frmFunctionKeys.2.vb) and declared nowhere else.
+    ' Created by InitializeComponent (frmFunctionKeys.InitializeComponent.vb) and declared nowhere else.
     Friend WithEvents tabBuySell As System.Windows.Forms.TabControl
     Friend WithEvents tabBuy As System.Windows.Forms.TabPage
     Friend WithEvents tabSell As System.Windows.Forms.TabPage
