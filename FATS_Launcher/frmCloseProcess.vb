@@ -98,20 +98,16 @@ Public Class frmCloseProcess
     End Sub
 
     Private Sub closeProcess(ByVal id As Integer)
-        Try
-            Dim proc As Process = runningProcess.Item(id)
-            Dim i As Integer = 0
-            proc.Kill()
-            ' Polls every 100 ms for at most 200 rounds, so the wait after Kill is capped at about
-            ' 20 seconds.
-            Do Until proc.HasExited Or i >= 200
-                Thread.Sleep(100)
-                i = i + 1
-            Loop
-            ' This half-second pause is taken even when the process exited at once.
-            Thread.Sleep(500)
-        Catch ex As Exception
-            Throw
-        End Try
+        Dim proc As Process = runningProcess.Item(id)
+        Dim i As Integer = 0
+        proc.Kill()
+        ' Polls every 100 ms for at most 200 rounds, so the wait after Kill is capped at about
+        ' 20 seconds.
+        Do Until proc.HasExited Or i >= 200
+            Thread.Sleep(100)
+            i = i + 1
+        Loop
+        ' This half-second pause is taken even when the process exited at once.
+        Thread.Sleep(500)
     End Sub
 End Class
