@@ -218,7 +218,7 @@ Partial Module modMainForm
                 Dim versionNumber As String = parm(0)
                 Dim versionNumberArray() As String = Split(versionNumber, ".")
                 Dim downloadURI As String = parm(1)
-                Dim filename As String = downloadURI.Substring(downloadURI.LastIndexOf("/") + 1)
+                Dim filename As String = System.IO.Path.GetFileName(downloadURI.Substring(downloadURI.LastIndexOf("/") + 1))
                 Dim filesize As Integer = CInt(parm(2))
 
                 Dim updateOK As Boolean = False

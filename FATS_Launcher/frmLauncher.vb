@@ -205,7 +205,7 @@ Public Class frmLauncher
             Next
 
             For count As Integer = 0 To filesDownloadPath.Length - 1
-                filesName(count) = filesDownloadPath(count).Substring(filesDownloadPath(count).LastIndexOf("/") + 1)
+                filesName(count) = Path.GetFileName(filesDownloadPath(count).Substring(filesDownloadPath(count).LastIndexOf("/") + 1))
             Next
 
             updateRequired = False
